@@ -10,7 +10,9 @@ Public Class EModem
     ''' <summary>
     ''' Milliseconds since system start, used for Wait and the LED deadlines.
     ''' </summary>
-    Private Declare Function GetTickCount Lib "kernel32" () As Integer
+    Private Function GetTickCount() As Integer
+        Return Environment.TickCount
+    End Function
 
     ''' <summary>
     ''' LED_ON_TIME is in milliseconds. Receive, Send and Both are the Mode values acted on.
@@ -19,6 +21,17 @@ Public Class EModem
     Const Receive As Integer = 1
     Const Send As Integer = 2
     Const Both As Integer = 3
+
+    Public Enum EModemMode
+        None = 0
+        WTF = Receive
+        DTF = Send
+    End Enum
+
+    Public Enum EModemSpeaker
+        SpeakerOff = 0
+    End Enum
+
     Private m_Cancel As Boolean
     Private m_Mode As Integer
     Private m_DownloadFilename As String

@@ -1,0 +1,48 @@
+Imports System.IO
+
+''' <summary>
+''' Starts the stand-in terminal (stubs/devices) on a COM link in a fresh folder, and runs an
+''' EModem session on a shown form until one of its outcome events.
+''' </summary>
+Public Class Device
+    Implements IDisposable
+
+    Public ReadOnly Folder As String = Path.Combine(Path.GetTempPath(), "lv" & Guid.NewGuid.ToString("N"))
+    Public ReadOnly Port As String = Path.Combine(Folder, "COM7")
+    Private ReadOnly proc As Process
+
+    Public Sub New(ByVal sendFile As String, ParamArray extra As String())
+        Directory.CreateDirectory(Folder)
+        Dim info As New ProcessStartInfo("mono", String.Join(" ", {Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Devices.exe"), Port, sendFile, Folder}.Concat(extra)))
+        info.UseShellExecute = False
+        info.RedirectStandardOutput = True
+        proc = Process.Start(info)
+        Assert.StartsWith("READY", proc.StandardOutput.ReadLine())
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        proc.Kill()
+        proc.WaitForExit()
+    End Sub
+
+    ''' <summary>Runs the session and returns "OK", "ABORT" or "ERROR".</summary>
+    Public Shared Function Run(ByVal em As SelriLix.EModem, Optional ByVal whenActive As Action = Nothing) As String
+        Dim result As String = ""
+        Dim f As New Form
+        f.Controls.Add(em)
+        AddHandler em.EModemOk, Sub() result = "OK"
+        AddHandler em.EModemAbort, Sub() result = "ABORT"
+        AddHandler em.EModemError, Sub() result = "ERROR"
+        If whenActive IsNot Nothing Then AddHandler em.EModemTransferActive, Sub() whenActive()
+        f.Show()
+        em.StartTransfer = True
+        Dim until As Date = Now.AddSeconds(60)
+        Do While result = "" AndAlso Now < until
+            Application.DoEvents()
+            Threading.Thread.Sleep(1)
+        Loop
+        f.Close()
+        Return result
+    End Function
+
+End Class
