@@ -1,5 +1,6 @@
 Public Class frmDataTransfer_CPT
     Private usb As New USB_CPT
+    Private mask As Boolean
 
     Private Sub frmDataTransfer_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
         On Error Resume Next
