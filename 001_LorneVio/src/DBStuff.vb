@@ -180,17 +180,19 @@ Public Module DBStuff
     End Function
 
     ''' <summary>
-    ''' Stores one transaction. An IN or OUT movement also moves Products.Quantity; a product code
-    ''' that is not in Products is kept as an exception. Manual movements, the terminal downloads
-    ''' and the data-file import all store through here.
+    ''' Stores one transaction. An IN or OUT movement also moves Products.Quantity, and one for a
+    ''' product code that is not in Products is kept as an exception (a stock-take count of an
+    ''' unknown code is found by the reports' join instead). Manual movements, stock take, the
+    ''' terminal downloads and the data-file import all store through here.
     ''' </summary>
     Public Function StoreMovement(ByVal TRXType As Integer, ByVal OpID As String, ByVal RefNo As String, ByVal ProductCode As String, ByVal SerialNo As String, ByVal Quantity As Double, ByVal DTS As Date) As Boolean
         Try
             If Not OpenDB() Then Return False
             Dim known As Boolean = PK_Exist("Products", "ProductCode", ProductCode)
+            Dim movement As Boolean = (TRXType = TRXTypes.StockMovementIN Or TRXType = TRXTypes.StockMovementOUT)
             Execute(Connection, "INSERT INTO Transactions (TRXType, OpID, RefNo, ProductCode, SerialNo, Quantity, DTS, Exception) VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p7)", _
-                TRXType, OpID, RefNo, ProductCode, SerialNo, Quantity, DTS, Not known)
-            If known And (TRXType = TRXTypes.StockMovementIN Or TRXType = TRXTypes.StockMovementOUT) Then
+                TRXType, OpID, RefNo, ProductCode, SerialNo, Quantity, DTS, movement And Not known)
+            If known And movement Then
                 Execute(Connection, "UPDATE Products SET Quantity = COALESCE(Quantity, 0) + @p0 WHERE ProductCode = @p1", IIf(TRXType = TRXTypes.StockMovementIN, Quantity, -Quantity), ProductCode)
             End If
             Return True
@@ -453,6 +455,24 @@ Public Module DBStuff
             MsgBox("Cannot process the downloaded transactions." & vbNewLine & vbNewLine & ex.Message, MsgBoxStyle.Critical, "Download results")
             Return False
         End Try
+    End Function
+
+    ''' <summary>
+    ''' Stores a stock movement data file (a scan a line: barcode,yyyyMMddHHmmss) as movements of
+    ''' one each, under the operator, reference and direction asked for in frmAutoEntry. Returns
+    ''' how many were stored, or -1 when the entry is cancelled.
+    ''' </summary>
+    Public Function StoreMovementDataFile(ByVal filename As String) As Integer
+        Dim entry As New frmAutoEntry
+        If entry.ShowDialog() <> DialogResult.OK Then Return -1
+        Dim stored As Integer = 0
+        For Each line As String In File.ReadAllLines(filename)
+            Dim f() As String = line.Split(","c)
+            If f.Length = 2 AndAlso StoreMovement(GlobalManualEntry.TRXType, GlobalManualEntry.OpID, GlobalManualEntry.RefNo, f(0).Trim, "", 1, _
+                    Date.ParseExact(f(1).Trim, "yyyyMMddHHmmss", Globalization.CultureInfo.InvariantCulture)) Then stored += 1
+        Next
+        MsgBox(stored.ToString & " stock movements stored.", MsgBoxStyle.Information, "Stock Movement Data")
+        Return stored
     End Function
 
     ''' <summary>

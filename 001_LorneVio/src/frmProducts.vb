@@ -4,6 +4,7 @@ Imports System.IO
 
 Public Class frmProducts
     Private ep1 As New ErrorProvider
+    Private mask As Boolean
 
     Private Sub tsbSearch_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles tsbSearch.KeyPress
         Try
@@ -860,6 +861,88 @@ Public Class frmProducts
         'Clean up any previous errors
         ep1.Clear()
 
+    End Sub
+
+    ''' <summary>
+    ''' Fills the fields from the product, keeping each value in its control's Tag for Escape (and
+    ''' the quantity in txtQuantity.Tag for the SETQTY check), shows its image and its
+    ''' transactions. The quantity is red at or below zero and sandy brown at or below the reorder
+    ''' level. False when there is no such product.
+    ''' </summary>
+    Private Function ShowProduct(ByVal ProductCode As String) As Boolean
+        Try
+            Dim ds As New DataSet
+            Dim sql() As String = {"SELECT ProductCode, ProductCode2, LongDescription, ShortDescription, BuyPrice, SellPrice, MinStockLevel, SupplierCode, ProductGroup, Zone, " & _
+                "AF1, AF2, AF3, AF4, Quantity, Consumable, ImageFilename FROM Products WHERE ProductCode = @p0", _
+                "SELECT CASE TRXType WHEN 1 THEN 'IN' WHEN 2 THEN 'OUT' WHEN 3 THEN 'STOCK TAKE' WHEN 4 THEN 'SET QTY' WHEN 5 THEN 'SET QTY (IMPORT)' END AS [Type], " & _
+                "OpID AS [Operator], RefNo AS [Reference], SerialNo AS [Serial No], Quantity, DTS AS [Date/Time] FROM Transactions WHERE ProductCode = @p0 ORDER BY DTS DESC"}
+            Dim names() As String = {"Product", "Transactions"}
+            For i As Integer = 0 To 1
+                Select Case Common.config.ServerType
+                    Case Common.ServerTypes.SQLCE
+                        Dim da As New SqlCeDataAdapter(sql(i), DBStuff.cn_SQLCE)
+                        da.SelectCommand.Parameters.AddWithValue("@p0", ProductCode)
+                        da.Fill(ds, names(i))
+                    Case Common.ServerTypes.DBENGINE
+                        Dim da As New SqlDataAdapter(sql(i), DBStuff.cn_SQL)
+                        da.SelectCommand.Parameters.AddWithValue("@p0", ProductCode)
+                        da.Fill(ds, names(i))
+                End Select
+            Next
+            If ds.Tables("Product").Rows.Count = 0 Then Return False
+
+            Dim r As DataRow = ds.Tables("Product").Rows(0)
+            Dim fields() As Control = {txtProductCode, txtSecondaryProductCode, txtDescription, txtShortDescription, txtBUYPrice, txtSELLPrice, txtReorderLevel, _
+                cbSupplierCode, cbGroup, cbZone, txtAF1, txtAF2, txtAF3, txtAF4, txtQuantity}
+            For i As Integer = 0 To fields.Length - 1
+                fields(i).Text = r(i).ToString
+                fields(i).Tag = fields(i).Text
+            Next
+            txtQuantity.Tag = Val(txtQuantity.Text)
+            ckbConsumable.Checked = (Val(r("Consumable").ToString) <> 0)
+
+            With txtQuantity
+                If Val(.Text) <= 0 Then
+                    .BackColor = Color.Red
+                ElseIf Val(.Text) <= Val(txtReorderLevel.Text) Then
+                    .BackColor = Color.SandyBrown
+                Else
+                    .BackColor = Color.White
+                End If
+            End With
+
+            pctProductImage.Tag = r("ImageFilename").ToString
+            pctProductImage.Image = Nothing
+            If pctProductImage.Tag.ToString.Length > 0 AndAlso File.Exists(Common.config.ImageFolder & pctProductImage.Tag.ToString) Then
+                Dim il As Image = Drawing.Image.FromFile(Common.config.ImageFolder & pctProductImage.Tag.ToString)
+                Dim newsize As Size = GetScaledImageDimension(il.Width, il.Height, pctProductImage.Width, pctProductImage.Height)
+                pctProductImage.Image = IIf(newsize.Width < il.Width, New Bitmap(il, newsize.Width, newsize.Height), il)
+            End If
+            pctProductImage.Visible = pctProductImage.Image IsNot Nothing
+            lblNoImage.Visible = Not pctProductImage.Visible
+            btnChoosePicture.Text = IIf(pctProductImage.Tag.ToString.Length > 0, "Change Image File", "Select Image File")
+
+            dgMain.DataSource = ds.Tables("Transactions")
+            FormatProductsGrid(dgMain)
+
+            Text = frmProductsTitle
+            SplitContainer1.Visible = True
+            tsbDelete.Enabled = True
+            tsbSave.Enabled = False
+            Return True
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Cannot show the product")
+            Return False
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' Fits the transaction grid's columns to its width, the quantity right-aligned.
+    ''' </summary>
+    Private Sub FormatProductsGrid(ByVal grid As DataGridView)
+        If grid.Columns.Count = 0 Then Exit Sub
+        grid.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.Fill
+        grid.Columns("Quantity").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
     End Sub
 
 End Class
