@@ -10,6 +10,7 @@ Public Class Dialogs
     Public ReadOnly Messages As New List(Of String)
     Private ReadOnly handlers As New Dictionary(Of Type, Action(Of Form))
     Private ReadOnly handled As New HashSet(Of Form)
+    Private ReadOnly seen As New HashSet(Of Form)
     Private WithEvents timer As New Timer With {.Interval = 50, .Enabled = True}
 
     Public Sub [On](Of T As Form)(ByVal handler As Action(Of T))
@@ -19,6 +20,8 @@ Public Class Dialogs
     Private Sub timer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles timer.Tick
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray
             If Not f.Visible OrElse handled.Contains(f) Then Continue For
+            ' A form is answered on the tick after it is first seen, once it has finished loading.
+            If seen.Add(f) Then Continue For
             If f.GetType.Name = "MessageBoxForm" Then
                 handled.Add(f)
                 Messages.Add(CStr(f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
@@ -37,13 +40,15 @@ Public Class Dialogs
 End Class
 
 ''' <summary>
-''' A fresh SQL CE database (the stand-in's SQLite file) made by DBStuff and set as the active one.
+''' The settings read as at start, and a fresh SQL CE database (the stand-in's SQLite file) made
+''' by DBStuff and set as the active one.
 ''' </summary>
 Public Module TestDb
 
     Public Function Fresh() As String
         Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), "lv" & Guid.NewGuid.ToString("N") & ".sdf")
         CloseDB()
+        ReadINIfile()
         config.ServerType = ServerTypes.SQLCE
         config.SQLCE_DBPath = file
         Using d As New Dialogs

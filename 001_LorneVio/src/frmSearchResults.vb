@@ -12,6 +12,9 @@ Public Class frmSearchResults
 
     Private Sub frmSearchResults_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         dgResults.DataSource = New DataView(ds.Tables("SearchResults"), "", IIf(sortby.Length > 0, "[" & sortby & "]", ""), DataViewRowState.CurrentRows)
+    End Sub
+
+    Private Sub dgResults_DataBindingComplete(ByVal sender As Object, ByVal e As DataGridViewBindingCompleteEventArgs) Handles dgResults.DataBindingComplete
         dgResults.Columns("Image Filename").Visible = False
     End Sub
 
