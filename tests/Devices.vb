@@ -23,6 +23,7 @@ Public Class Device
     Public Sub Dispose() Implements IDisposable.Dispose
         proc.Kill()
         proc.WaitForExit()
+        Directory.Delete(Folder, True)
     End Sub
 
     ''' <summary>Runs the session and returns "OK", "ABORT" or "ERROR".</summary>
