@@ -12,8 +12,23 @@ Public Class Device
     Private ReadOnly proc As Process
 
     Public Sub New(ByVal sendFile As String, ParamArray extra As String())
+        Me.New({"{port}", sendFile, "{folder}"}.Concat(extra))
+    End Sub
+
+    ''' <summary>The stand-in label printer on 127.0.0.1:printerPort, writing to Labels.</summary>
+    Public Sub New(ByVal printerPort As Integer)
+        Me.New({"--printer", printerPort.ToString, "{folder}/labels.prn"})
+    End Sub
+
+    Public ReadOnly Property Labels As String
+        Get
+            Return Path.Combine(Folder, "labels.prn")
+        End Get
+    End Property
+
+    Private Sub New(ByVal args As IEnumerable(Of String))
         Directory.CreateDirectory(Folder)
-        Dim info As New ProcessStartInfo("mono", String.Join(" ", {Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Devices.exe"), Port, sendFile, Folder}.Concat(extra)))
+        Dim info As New ProcessStartInfo("mono", String.Join(" ", {Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Devices.exe")}.Concat(args).Select(Function(a) a.Replace("{port}", Port).Replace("{folder}", Folder))))
         info.UseShellExecute = False
         info.RedirectStandardOutput = True
         proc = Process.Start(info)

@@ -62,4 +62,40 @@ Public Class EModemTests
         End Using
     End Sub
 
+    Private Shared Function NewModemCall(ByVal d As Device, ByVal number As String) As EModem
+        Dim em As EModem = NewEModem(d, EModem.EModemMode.WTF)
+        em.IrDACradle8300 = False
+        em.UseModem = True
+        em.TelephoneNo = number
+        em.ModemAutoAnswer = (number = "")
+        em.DialAttempts = 2
+        Return em
+    End Function
+
+    <Fact>
+    Public Sub ReceivesOverTheModemByDiallingAndByAnswering()
+        Dim data As Byte() = Sample(128 * 3)
+        Dim source As String = Path.GetTempFileName()
+        File.WriteAllBytes(source, data)
+        For Each number As String In {"01234 567890", ""}
+            Using d As New Device(source, "--modem", "--ring")
+                Dim em As EModem = NewModemCall(d, number)
+                Assert.Equal("OK", Device.Run(em))
+                Dim got As Byte() = File.ReadAllBytes(em.DownloadFilename)
+                Assert.Equal(data, got.Take(data.Length).ToArray)
+                Assert.Equal(data.Length + 2, got.Length)
+            End Using
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub BusyNumberEndsInEModemAbort()
+        Using d As New Device("-", "--modem", "--busy=555")
+            Dim em As EModem = NewModemCall(d, "555")
+            em.DialAttempts = 1
+            Assert.Equal("ABORT", Device.Run(em))
+            Assert.Equal("Busy", em.ErrorMessage)
+        End Using
+    End Sub
+
 End Class

@@ -1915,6 +1915,8 @@ Public Class EModem
         If RX_tick <= GetTickCount() Then
             lblRX.BackColor = Color.DarkGreen
         End If
+        ' Mono's SerialPort never raises DataReceived, so waiting bytes are also handed on here.
+        If SerialPort1.IsOpen AndAlso SerialPort1.BytesToRead > 0 Then SerialPort1_DataReceived(SerialPort1, Nothing)
 
     End Sub
 

@@ -9,7 +9,11 @@
 '                 silence; Chr(4) ends it once every packet has its ACK
 '   upload        it answers the PC's Chr(&H15) + size with Chr(&H1C), checks each packet the same
 '                 way with ACK/NAK and, at Chr(4), saves the first size bytes as UPLOAD.DAT
-' Usage: mono Devices.exe LINK SENDFILE SAVEFOLDER   (SENDFILE "-" offers nothing)
+' With --modem a Hayes modem stands in front of it: AT commands get OK, ATD<number> gets CONNECT
+' (BUSY for --busy=<number>, NO CARRIER for --nocarrier=<number>), --ring calls the PC once it has
+' set auto answer (RING, then CONNECT), and the call ends when the PC closes the port.
+' Usage: mono Devices.exe LINK SENDFILE SAVEFOLDER [--modem [--ring] [--busy=N] [--nocarrier=N]]
+' (SENDFILE "-" offers nothing)
 Imports System.IO
 Imports System.Runtime.InteropServices
 
@@ -51,10 +55,16 @@ Module Terminal
     End Function
     <DllImport("libc")> Private Function read(ByVal fd As Integer, ByVal buf As Byte(), ByVal count As IntPtr) As IntPtr
     End Function
+    <DllImport("libc")> Private Function readlink(ByVal path As String, ByVal buf As Byte(), ByVal size As IntPtr) As IntPtr
+    End Function
     <DllImport("libc")> Private Function write(ByVal fd As Integer, ByVal buf As Byte(), ByVal count As IntPtr) As IntPtr
     End Function
 
     Sub Main(ByVal args As String())
+        If args(0) = "--printer" Then
+            Printer.Run(CInt(args(1)), args(2))
+            Return
+        End If
         Dim offerFile As String = args(1)
         Dim saveFolder As String = args(2)
         fd = posix_openpt(&H102) ' O_RDWR | O_NOCTTY
@@ -71,7 +81,18 @@ Module Terminal
         symlink(slaveName, args(0))
         Console.WriteLine("READY " & args(0) & " -> " & slaveName)
 
+        Dim modem As Boolean = args.Contains("--modem")
+        Dim online As Boolean = Not modem
+        Dim checked As Date = Now
         Do
+            If modem AndAlso online AndAlso Now > checked.AddMilliseconds(300) Then
+                checked = Now
+                online = PortOpenElsewhere(slaveName)
+            End If
+            If Not online Then
+                online = ModemCommand(args)
+                Continue Do
+            End If
             Dim b As Integer = ReadByte(1000)
             Select Case b
                 Case -1
@@ -91,6 +112,62 @@ Module Terminal
             End Select
         Loop
     End Sub
+
+    Private commandLine As String = ""
+    Private ringAt As Date = Date.MaxValue
+
+    ' The modem in command mode: one byte of an AT command, or the ring when it is due. True once
+    ' a call is connected.
+    Private Function ModemCommand(ByVal args As String()) As Boolean
+        Dim b As Integer = ReadByte(100)
+        If b = -1 Then
+            If Now < ringAt Then Return False
+            ringAt = Date.MaxValue
+            Send(vbCrLf & "RING" & vbCrLf)
+            Threading.Thread.Sleep(300)
+            Send(vbCrLf & "CONNECT 9600" & vbCrLf)
+            Return True
+        End If
+        If b <> 13 Then
+            If b <> 10 Then commandLine &= Chr(b)
+            Return False
+        End If
+        Dim command As String = commandLine.Trim.ToUpper
+        commandLine = ""
+        If command.StartsWith("ATD") Then
+            Dim number As String = command.Substring(3)
+            Threading.Thread.Sleep(500)
+            If args.Contains("--busy=" & number) Then
+                Send(vbCrLf & "BUSY" & vbCrLf)
+            ElseIf args.Contains("--nocarrier=" & number) Then
+                Send(vbCrLf & "NO CARRIER" & vbCrLf)
+            Else
+                Send(vbCrLf & "CONNECT 9600" & vbCrLf)
+                Return True
+            End If
+        ElseIf command.StartsWith("AT") Then
+            If command = "ATS0=1" AndAlso args.Contains("--ring") Then ringAt = Now.AddSeconds(2)
+            Send(vbCrLf & "OK" & vbCrLf)
+        End If
+        Return False
+    End Function
+
+    ' True while another process holds the port open: the call ends when the PC closes it.
+    Private Function PortOpenElsewhere(ByVal slaveName As String) As Boolean
+        Dim own As String = Process.GetCurrentProcess.Id.ToString
+        Dim buf(255) As Byte
+        For Each dir As String In Directory.GetDirectories("/proc")
+            If Not IsNumeric(Path.GetFileName(dir)) OrElse Path.GetFileName(dir) = own Then Continue For
+            Try
+                For Each link As String In Directory.GetFiles(Path.Combine(dir, "fd"))
+                    Dim n As Integer = readlink(link, buf, New IntPtr(buf.Length)).ToInt32
+                    If n > 0 AndAlso Text.Encoding.ASCII.GetString(buf, 0, n) = slaveName Then Return True
+                Next
+            Catch ex As Exception
+            End Try
+        Next
+        Return False
+    End Function
 
     ' Download: numbered packets, each resent until its ACK, then EOT.
     Private Sub SendFile(ByVal data As Byte())
