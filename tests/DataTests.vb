@@ -42,7 +42,7 @@ Public Class DataTests
         Assert.Equal(1L, Scalar("SELECT COUNT(*) FROM Products"))
     End Sub
 
-    Private Shared Function ImportCsv(ByVal lines As String()) As Import_RV
+    Friend Shared Function ImportCsv(ByVal lines As String()) As Import_RV
         Dim csv As String = Path.GetTempFileName()
         File.WriteAllLines(csv, lines)
         Using d As New Dialogs

@@ -4,7 +4,7 @@ Public Class ReportTests
     ''' Runs the chosen report through frmReports' own Run Report path and returns the rows and the
     ''' criteria line the viewer shows.
     ''' </summary>
-    Private Shared Function RunReport(ByVal reportType As Integer, ByVal filter As Action(Of frmReports), ByRef criteria As String) As DataTable
+    Friend Shared Function RunReport(ByVal reportType As Integer, ByVal filter As Action(Of frmReports), ByRef criteria As String) As DataTable
         Dim shown As DataTable = Nothing
         Dim text As String = ""
         Using d As New Dialogs
@@ -26,7 +26,7 @@ Public Class ReportTests
         Return shown
     End Function
 
-    Private Shared Function Codes(ByVal t As DataTable) As String
+    Friend Shared Function Codes(ByVal t As DataTable) As String
         Return String.Join(",", t.Rows.Cast(Of DataRow).Select(Function(r) r("ProductCode").ToString).ToArray)
     End Function
 
