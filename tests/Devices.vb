@@ -1,14 +1,14 @@
 Imports System.IO
 
 ''' <summary>
-''' Starts the stand-in terminal (stubs/devices) on a COM link in a fresh folder, and runs an
-''' EModem session on a shown form until one of its outcome events.
+''' Starts the stand-in terminal (stubs/devices) on the link COM7 in the working folder, its files
+''' in a fresh folder, and runs an EModem session on a shown form until one of its outcome events.
 ''' </summary>
 Public Class Device
     Implements IDisposable
 
     Public ReadOnly Folder As String = Path.Combine(Path.GetTempPath(), "lv" & Guid.NewGuid.ToString("N"))
-    Public ReadOnly Port As String = Path.Combine(Folder, "COM7")
+    Public ReadOnly Port As String = Path.Combine(Environment.CurrentDirectory, "COM7")
     Private ReadOnly proc As Process
 
     Public Sub New(ByVal sendFile As String, ParamArray extra As String())
@@ -38,6 +38,7 @@ Public Class Device
     Public Sub Dispose() Implements IDisposable.Dispose
         proc.Kill()
         proc.WaitForExit()
+        File.Delete(Port)
         Directory.Delete(Folder, True)
     End Sub
 

@@ -59,7 +59,7 @@ End Class
 Public Class StockMovementsSummaryCER
     Inherits ReportClass
     Public Sub New()
-        MyBase.New("StockData", TextObjects, {"ProductCode", "LongDescription", "TRXType", "RefNo", "ADJQuantity", "Quantity"})
+        MyBase.New("StockData", TextObjects, {"SupplierCode", "ProductCode", "LongDescription", "TRXType", "ADJQuantity", "Quantity"})
     End Sub
 End Class
 
