@@ -31,4 +31,20 @@ Public Class CommonTests
         Assert.Equal("", Crypto.decrypt("ABC"))
     End Sub
 
+    <Fact>
+    Public Sub WithoutAValidLicenceFileTheProgramIsInDemo()
+        CreateFileWorkspace()
+        Assert.False(IO.File.Exists(LicenceFile()))
+        Assert.False(ReadLicence())
+        Assert.True(LicenceInfo.Demo)
+        Try
+            IO.File.WriteAllText(LicenceFile(), Crypto.encrypt("Someone|63|not a date"))
+            Assert.False(ReadLicence())
+            Assert.True(LicenceInfo.Demo)
+            Assert.Equal(0, LicenceInfo.Modules)
+        Finally
+            IO.File.Delete(LicenceFile())
+        End Try
+    End Sub
+
 End Class

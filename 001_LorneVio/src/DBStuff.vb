@@ -256,40 +256,29 @@ Public Module DBStuff
         End Try
     End Function
 
-    Public Function CreateDB_SQLCE(ByVal file As String) As Boolean
+    ' Runs one SqlCeEngine job on the file; a failure is shown under the given title.
+    Private Function EngineJob(ByVal file As String, ByVal job As Action(Of SqlCeEngine), ByVal title As String) As Boolean
         Try
             Using engine As New SqlCeEngine("Data Source=" & file)
-                engine.CreateDatabase()
+                job(engine)
             End Using
+            Return True
         Catch ex As Exception
-            MsgBox(ex.Message, MsgBoxStyle.Critical, "Cannot create the database")
+            MsgBox(ex.Message, MsgBoxStyle.Critical, title)
             Return False
         End Try
-        Return UpdateDBStructure_SQLCE(file)
+    End Function
+
+    Public Function CreateDB_SQLCE(ByVal file As String) As Boolean
+        Return EngineJob(file, Sub(engine) engine.CreateDatabase(), "Cannot create the database") AndAlso UpdateDBStructure_SQLCE(file)
     End Function
 
     Public Function ShrinkDB_SQLCE(ByVal file As String) As Boolean
-        Try
-            Using engine As New SqlCeEngine("Data Source=" & file)
-                engine.Shrink()
-            End Using
-            Return True
-        Catch ex As Exception
-            MsgBox(ex.Message, MsgBoxStyle.Critical, "Cannot shrink the database")
-            Return False
-        End Try
+        Return EngineJob(file, Sub(engine) engine.Shrink(), "Cannot shrink the database")
     End Function
 
     Public Function RepairDB_SQLCE(ByVal file As String) As Boolean
-        Try
-            Using engine As New SqlCeEngine("Data Source=" & file)
-                engine.Repair(Nothing, RepairOption.RecoverCorruptedRows)
-            End Using
-            Return True
-        Catch ex As Exception
-            MsgBox(ex.Message, MsgBoxStyle.Critical, "Cannot repair the database")
-            Return False
-        End Try
+        Return EngineJob(file, Sub(engine) engine.Repair(Nothing, RepairOption.RecoverCorruptedRows), "Cannot repair the database")
     End Function
 
     Private Function ProductValues(ByVal ps As ProductStructure) As Object()
