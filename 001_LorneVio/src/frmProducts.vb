@@ -922,6 +922,7 @@ Public Class frmProducts
             lblNoImage.Visible = Not pctProductImage.Visible
             btnChoosePicture.Text = IIf(pctProductImage.Tag.ToString.Length > 0, "Change Image File", "Select Image File")
 
+            lblSMT.Text = "Transactions for " & ProductCode
             dgMain.DataSource = ds.Tables("Transactions")
             FormatProductsGrid(dgMain)
 
