@@ -123,21 +123,4 @@ Public Class DataTests
         Assert.Equal(0L, Scalar("SELECT COUNT(*) FROM Transactions WHERE TRXType = 1 AND DTS < '" & Format(Today.AddDays(1), "yyyy-MM-dd") & "'"))
     End Sub
 
-    <Fact>
-    Public Sub DownloadedDataFileIsStoredWithoutItsPaddingAndMovedToHistory()
-        TestDb.Fresh()
-        AddProduct("T1", 0)
-        Dim data As String = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "/ERS/LorneVio/"
-        CreateFileWorkspace()
-        File.WriteAllText(data & "DATA.TRX", "1,OP1,REF1,T1,,6,20260301101500" & vbCrLf & "2,OP1,REF1,T1,SN1,2,20260301101600" & vbCrLf &
-                          New String(Chr(26), 60) & vbCrLf)
-        Using d As New Dialogs
-            Assert.True(CPT_ProcessDownloadedData(New frmDataTransfer_CPT))
-            Assert.Equal("2 of 2 transactions stored.", d.Messages.Single)
-        End Using
-        Assert.Equal(4D, Scalar("SELECT Quantity FROM Products WHERE ProductCode = 'T1'"))
-        Assert.Equal(1L, Scalar("SELECT COUNT(*) FROM Transactions WHERE SerialNo = 'SN1' AND DTS = '2026-03-01 10:16:00'"))
-        Assert.False(File.Exists(data & "DATA.TRX"))
-    End Sub
-
 End Class

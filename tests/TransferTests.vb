@@ -25,6 +25,7 @@ Public Class TransferTests
             f.Show()
             f.btnDownload.PerformClick()
             Assert.Equal("2 of 2 transactions stored.", WaitFor(d, "transactions stored"))
+            Assert.False(File.Exists(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "/ERS/LorneVio/DATA.TRX"))
             f.btnUpload.PerformClick()
             Dim upload As String = Path.Combine(terminal.Folder, "UPLOAD.DAT")
             Dim until As Date = Now.AddSeconds(30)

@@ -1903,7 +1903,9 @@ Public Class EModem
         TransferTimer.Enabled = False
     End Sub
     ''' <summary>
-    ''' Runs every 5 ms from design time and dims each light whose deadline has passed.
+    ''' Runs every 5 ms from design time and dims each light whose deadline has passed; it also
+    ''' hands bytes waiting in the port to the DataReceived handler, which Mono's SerialPort never
+    ''' raises itself.
     ''' </summary>
     Private Sub LEDTimer_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LEDTimer.Tick
         On Error Resume Next
@@ -1915,7 +1917,6 @@ Public Class EModem
         If RX_tick <= GetTickCount() Then
             lblRX.BackColor = Color.DarkGreen
         End If
-        ' Mono's SerialPort never raises DataReceived, so waiting bytes are also handed on here.
         If SerialPort1.IsOpen AndAlso SerialPort1.BytesToRead > 0 Then SerialPort1_DataReceived(SerialPort1, Nothing)
 
     End Sub
