@@ -203,8 +203,12 @@ Module Server
     ' Runs the statement and writes its rows or count; an SQLite error becomes an ERROR token.
     Private Sub Batch(ByVal db As SqliteConnection, ByVal sql As String, ByVal values As IEnumerable(Of KeyValuePair(Of String, Object)), ByVal reply As MemoryStream, ByVal inProc As Boolean)
         Dim doneToken As Byte = If(inProc, CByte(&HFF), CByte(&HFD))
-        Dim names As String = String.Join(" UNION ALL ", Directory.GetFiles(folder, "*.db").Select(Function(f) "SELECT '" & Path.GetFileNameWithoutExtension(f) & "' AS name").ToArray)
-        Dim cmd As New SqliteCommand(System.Text.RegularExpressions.Regex.Replace(TSql.Translate(sql), "sys\.databases", "(" & names & ")", System.Text.RegularExpressions.RegexOptions.IgnoreCase), db)
+        sql = TSql.Translate(sql)
+        If sql.IndexOf("sys.databases", StringComparison.OrdinalIgnoreCase) >= 0 Then
+            Dim names As String = String.Join(" UNION ALL ", Directory.GetFiles(folder, "*.db").Select(Function(f) "SELECT '" & Path.GetFileNameWithoutExtension(f) & "' AS name").ToArray)
+            sql = System.Text.RegularExpressions.Regex.Replace(sql, "sys\.databases", "(" & names & ")", System.Text.RegularExpressions.RegexOptions.IgnoreCase)
+        End If
+        Dim cmd As New SqliteCommand(sql, db)
         If values IsNot Nothing Then
             For Each v As KeyValuePair(Of String, Object) In values
                 cmd.Parameters.Add(New SqliteParameter(v.Key, TSql.Value(v.Value)))
