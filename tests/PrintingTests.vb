@@ -42,4 +42,19 @@ Public Class PrintingTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub ReorderLevelLineCarriesTheProductsReorderLevel()
+        TestDb.Fresh()
+        Assert.True(CreateNewProduct(New ProductStructure With {.ProductCode = "RL1", .ReorderLevel = "17", .ImageFilename = ""}))
+        LicenceInfo = New LicenceStructure With {.Modules = 8, .Expired = "0"}
+        Dim b As New frmBarcodePrinting
+        b.Show()
+        b.cbPrinterType.SelectedIndex = 1
+        b.tsbSearch.Text = "RL1"
+        b.tsbSearchbtn.PerformClick()
+        b.cbLine1.SelectedItem = "Re-order Level"
+        Assert.Contains("^FD17^FS", BarcodePrinting.ConstructRAW(b.cbPrinterType.SelectedItem, b.cbMediaType.SelectedItem, b.dgSearch.Rows(0), b.cbLine1, b.cbLine2, b.cbLine3, b.cbLine4, 1, 4))
+        b.Close()
+    End Sub
+
 End Class

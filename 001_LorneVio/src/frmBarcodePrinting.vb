@@ -157,7 +157,7 @@ Public Class frmBarcodePrinting
         If strText.Length = 0 Then Exit Sub
 
         Hourglass(True)
-        Dim sql_fields As String = "SELECT ProductCode AS [Product Code], ProductCode2 AS [Secondary Product Code], LongDescription AS [Long Description], ShortDescription AS [Short Description], BuyPrice AS [Buy Price], SellPrice AS [Sell Price], MinStockLevel AS [Reorder Level], SupplierCode AS [Supplier Code], ProductGroup AS [Product Group], Zone, AF1 AS [" & IIf(Config.AF1.Trim <> "", Config.AF1, "Additional Field 1") & "], " & _
+        Dim sql_fields As String = "SELECT ProductCode AS [Product Code], ProductCode2 AS [Secondary Product Code], LongDescription AS [Long Description], ShortDescription AS [Short Description], BuyPrice AS [Buy Price], SellPrice AS [Sell Price], MinStockLevel AS [Re-order Level], SupplierCode AS [Supplier Code], ProductGroup AS [Product Group], Zone, AF1 AS [" & IIf(Config.AF1.Trim <> "", Config.AF1, "Additional Field 1") & "], " & _
                                             "AF2 AS [" & IIf(Config.AF2.Trim <> "", Config.AF2, "Additional Field 2") & "], " & _
                                             "AF3 AS [" & IIf(Config.AF3.Trim <> "", Config.AF3, "Additional Field 3") & "], " & _
                                             "AF4 AS [" & IIf(Config.AF4.Trim <> "", Config.AF4, "Additional Field 4") & "] " & _
