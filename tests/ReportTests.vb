@@ -89,4 +89,32 @@ Public Class ReportTests
         Assert.Equal(3D, CDec(t.Rows(0)("Difference")))
     End Sub
 
+    <Fact>
+    Public Sub ItemsOnSiteOfOneProductListEachReference()
+        Products()
+        StoreMovement(TRXTypes.StockMovementOUT, "OP", "JOB1", "A", "", 3, Now)
+        StoreMovement(TRXTypes.StockMovementIN, "OP", "JOB1", "A", "", 1, Now)
+        StoreMovement(TRXTypes.StockMovementOUT, "OP", "JOB2", "A", "", 2, Now)
+        StoreMovement(TRXTypes.StockMovementOUT, "OP", "JOB1", "C", "", 5, Now)
+        Dim criteria As String = ""
+        Dim t As DataTable = RunReport(8, Sub(r) r.txtProductCode.Text = "A", criteria)
+        Assert.Equal("A,A", Codes(t))
+        Assert.Equal({"JOB1", "JOB2"}, t.Rows.Cast(Of DataRow).Select(Function(r) r("RefNo").ToString).OrderBy(Function(x) x).ToArray)
+    End Sub
+
+    <Fact>
+    Public Sub NonConsumableItemsOnSiteKeepToTheReferenceFilterForUnknownCodes()
+        Products()
+        StoreMovement(TRXTypes.StockMovementOUT, "OP", "JOB3", "A", "", 3, Now)
+        StoreMovement(TRXTypes.StockMovementOUT, "OP", "JOB1", "UNKNOWN", "", 1, Now)
+        Dim criteria As String = ""
+        ' As a user gets there: the filters stay as Items On-Site set them.
+        Dim t As DataTable = RunReport(10, Sub(r)
+                                               r.cbReportType.SelectedIndex = 8
+                                               r.cbRef.Text = "JOB3"
+                                               r.cbReportType.SelectedIndex = 10
+                                           End Sub, criteria)
+        Assert.Equal("A", Codes(t))
+    End Sub
+
 End Class

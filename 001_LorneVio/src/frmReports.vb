@@ -1177,11 +1177,11 @@ Public Class frmReports
                     Case ReportTypes.ITEMS_ON_SITE_CONSUMABLE_ONLY
                         sql = "WHERE p.Consumable <> 0 AND p.Consumable IS NOT NULL "
                     Case ReportTypes.ITEMS_ON_SITE_NON_CONSUMABLE_ONLY
-                        sql = "WHERE p.Consumable IS NULL OR p.Consumable = 0 "
+                        sql = "WHERE (p.Consumable IS NULL OR p.Consumable = 0) "
                 End Select
 
                 'create rest of sql statement
-                CreateSELECTstring(sql, hr)
+                CreateSELECTstring(sql, hr, "t.")
                 If sql.Length > 0 Then inSQL &= sql
 
                 ' t.RefNo in the grouping makes one row per reference. p.Consumable must be
