@@ -81,13 +81,26 @@ Public Class DatabaseEngineTests
         Assert.True(PK_Exist("Products", "Quantity", "9"))
     End Sub
 
+    ' A first setup: nothing saved yet, the user and password only typed in Options.
     <Fact>
-    Public Sub BrowseListsTheServersDatabases()
+    Public Sub BrowseListsTheServersDatabasesWithTheUserTypedInOptions()
         Dim name As String = UseDatabaseEngine()
-        Dim f As New frmBrowse4 With {.OpMode = frmBrowse4.BrowseMode.Databases, .SQLServerName = config.DBE_ServerName}
-        f.Show()
-        Assert.Contains(name, f.lbItems.Items.Cast(Of String))
-        f.Close()
+        config.DBE_Username = ""
+        config.DBE_Password = Crypto.encrypt("")
+        Dim listed As New List(Of String)
+        Dim o As frmOptions = Global.LorneVio.My.MyProject.Forms.frmOptions
+        Using d As New Dialogs
+            d.On(Of frmBrowse4)(Sub(f)
+                                    listed.AddRange(f.lbItems.Items.Cast(Of String))
+                                    f.Close()
+                                End Sub)
+            o.Show()
+            o.tbSQLUsername.Text = "stock"
+            o.tbSQLPassword.Text = "Pa55word"
+            o.btnBrowseDatabases.PerformClick()
+            o.Close()
+        End Using
+        Assert.Contains(name, listed)
     End Sub
 
 End Class

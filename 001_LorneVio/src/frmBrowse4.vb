@@ -3,8 +3,8 @@ Imports System.Data.SqlClient
 
 ''' <summary>
 ''' Lists the SQL Servers on the network (OpMode Servers) or the databases of SQLServerName
-''' (OpMode Databases, signing in with the saved Database Engine user). OK returns the chosen
-''' name in Selected.
+''' (OpMode Databases, signing in with the user and password typed in frmOptions, which opens
+''' this form, so they work before Ok). OK returns the chosen name in Selected.
 ''' </summary>
 Public Class frmBrowse4
 
@@ -28,8 +28,8 @@ Public Class frmBrowse4
                 Next
             Else
                 Me.Text = "Browse for Databases on " & SQLServerName
-                Using cn As New SqlConnection("Data Source=" & SQLServerName & ";Initial Catalog=master;User ID=" & config.DBE_Username & _
-                        ";Password=" & Crypto.decrypt(config.DBE_Password) & ";Connect Timeout=" & config.DBE_Connection_Timeout.ToString & ";Encrypt=false")
+                Using cn As New SqlConnection("Data Source=" & SQLServerName & ";Initial Catalog=master;User ID=" & frmOptions.tbSQLUsername.Text.Trim & _
+                        ";Password=" & frmOptions.tbSQLPassword.Text.Trim & ";Connect Timeout=" & config.DBE_Connection_Timeout.ToString & ";Encrypt=false")
                     cn.Open()
                     Using r As SqlDataReader = New SqlCommand("SELECT name FROM sys.databases ORDER BY name", cn).ExecuteReader()
                         While r.Read()
