@@ -17,6 +17,11 @@ Public Class Dialogs
         handlers(GetType(T)) = Sub(f) handler(CType(f, T))
     End Sub
 
+    ' For a dialog whose form class is the framework's own (a FolderBrowserDialog's form).
+    Public Sub [On](ByVal type As Type, ByVal handler As Action(Of Form))
+        handlers(type) = handler
+    End Sub
+
     Private Sub timer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles timer.Tick
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray
             If Not f.Visible OrElse handled.Contains(f) Then Continue For

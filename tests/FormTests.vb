@@ -48,6 +48,24 @@ Public Class FormTests
     End Sub
 
     <Fact>
+    Public Sub OptionsOkRefusedForAMissingImageFolderKeepsTheSettings()
+        TestDb.Fresh()
+        config.ShowImages = False
+        Dim f As New frmOptions
+        Using d As New Dialogs
+            f.Show()
+            f.txtAF1.Text = "Cancelled"
+            f.chkShowImages.Checked = True
+            f.tbImageFolder.Text = "/no/such/folder"
+            f.btnOK.PerformClick()
+            Assert.Equal("The image location specified does not exist!", d.Messages.Single)
+            f.btnCancel.PerformClick()
+        End Using
+        Assert.NotEqual("Cancelled", config.AF1)
+        Assert.False(config.ShowImages)
+    End Sub
+
+    <Fact>
     Public Sub SearchWithSeveralHitsShowsTheChosenProductAndSavesAQuantityChange()
         TestDb.Fresh()
         AddProduct("S1", 1)
@@ -159,7 +177,7 @@ Public Class FormTests
         AddProduct("B1", 0)
         Dim terminal As String = Path.Combine(Environment.CurrentDirectory, "COM7.opn")
         File.WriteAllLines(terminal, {"B1,20260301090000", "B1,20260301090500", "NEW9,20260301091000"})
-        config.OPN_USB_COMport = 7
+        config.OPN_USB_COMport = 0
         config.OPN_SM_Path = Path.GetTempPath()
         LicenceInfo = New LicenceStructure With {.Modules = 4, .Expired = "0"}
         Using d As New Dialogs
@@ -172,7 +190,10 @@ Public Class FormTests
             Dim t As New frmDataTransfer_OPN
             t.Show()
             t.btnDownload.PerformClick()
-            Assert.Equal("3 stock movements stored.", d.Messages.Single)
+            Assert.Equal("No communications port selected!", d.Messages.Single)
+            t.cbPort.SelectedItem = "COM7"
+            t.btnDownload.PerformClick()
+            Assert.Equal("3 stock movements stored.", d.Messages.Last)
             Assert.StartsWith("3 scans saved to ", t.lblmsg.Text)
             Assert.Equal(3, File.ReadAllLines(t.lblmsg.Text.Substring(17)).Length)
             t.Close()
@@ -180,6 +201,40 @@ Public Class FormTests
         Assert.Equal("", File.ReadAllText(terminal))
         Assert.Equal(2D, Scalar("SELECT Quantity FROM Products WHERE ProductCode = 'B1'"))
         Assert.Equal(1L, Scalar("SELECT COUNT(*) FROM Transactions WHERE ProductCode = 'NEW9' AND Exception = 1 AND RefNo = 'VAN'"))
+        Assert.True(ReadINIfile())
+        Assert.Equal(7, config.OPN_USB_COMport)
+    End Sub
+
+    <Fact>
+    Public Sub DataFileImportFromTheChosenFolderSkipsALineWithABadDate()
+        TestDb.Fresh()
+        AddProduct("B2", 0)
+        Dim folder As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "lvsm" & Guid.NewGuid.ToString("N"))).FullName
+        File.WriteAllLines(Path.Combine(folder, "SM1.txt"), {"B2,20260301090000", "B2,2026-03-01 09:05", "B2,20260301091000"})
+        config.OPN_SM_Path = ""
+        Dim i As New frmOPNImport
+        Using d As New Dialogs
+            d.On(GetType(CommonDialog).Assembly.GetType("System.Windows.Forms.CommonDialog+DialogForm"), Sub(f)
+                                                                                                         i.FolderBrowserDialog1.SelectedPath = folder
+                                                                                                         f.DialogResult = DialogResult.OK
+                                                                                                     End Sub)
+            d.On(Of frmAutoEntry)(Sub(f)
+                                      f.tbOperatorID.Text = "OP"
+                                      f.tbRefNo.Text = "R"
+                                      f.cbDirection.SelectedIndex = 0
+                                      f.btnNext.PerformClick()
+                                  End Sub)
+            i.Show()
+            i.btnFolder.PerformClick()
+            Assert.Equal({"SM1.txt"}, i.lbFiles.Items.Cast(Of String))
+            i.lbFiles.SelectedIndex = 0
+            i.btnImport.PerformClick()
+            Assert.Equal("2 stock movements stored.", d.Messages.Single)
+            i.Close()
+        End Using
+        Assert.Equal(2D, Scalar("SELECT Quantity FROM Products WHERE ProductCode = 'B2'"))
+        Assert.True(ReadINIfile())
+        Assert.Equal(folder, config.OPN_SM_Path)
     End Sub
 
     <Fact>

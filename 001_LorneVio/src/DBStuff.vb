@@ -457,8 +457,10 @@ Public Module DBStuff
         Dim stored As Integer = 0
         For Each line As String In File.ReadAllLines(filename)
             Dim f() As String = line.Split(","c)
-            If f.Length = 2 AndAlso StoreMovement(GlobalManualEntry.TRXType, GlobalManualEntry.OpID, GlobalManualEntry.RefNo, f(0).Trim, "", 1, _
-                    Date.ParseExact(f(1).Trim, "yyyyMMddHHmmss", Globalization.CultureInfo.InvariantCulture)) Then stored += 1
+            Dim dts As Date
+            ' A line without two fields or with a bad date/time is skipped.
+            If f.Length = 2 AndAlso Date.TryParseExact(f(1).Trim, "yyyyMMddHHmmss", Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, dts) AndAlso _
+                    StoreMovement(GlobalManualEntry.TRXType, GlobalManualEntry.OpID, GlobalManualEntry.RefNo, f(0).Trim, "", 1, dts) Then stored += 1
         Next
         MsgBox(stored.ToString & " stock movements stored.", MsgBoxStyle.Information, "Stock Movement Data")
         Return stored

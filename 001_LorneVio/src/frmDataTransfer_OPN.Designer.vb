@@ -20,6 +20,7 @@ Partial Class frmDataTransfer_OPN
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.lblPort = New System.Windows.Forms.Label
+        Me.cbPort = New System.Windows.Forms.ComboBox
         Me.lblmsg = New System.Windows.Forms.Label
         Me.btnDownload = New System.Windows.Forms.Button
         Me.btnClose = New System.Windows.Forms.Button
@@ -29,8 +30,17 @@ Partial Class frmDataTransfer_OPN
         '
         Me.lblPort.Location = New System.Drawing.Point(12, 12)
         Me.lblPort.Name = "lblPort"
-        Me.lblPort.Size = New System.Drawing.Size(376, 20)
+        Me.lblPort.Size = New System.Drawing.Size(80, 20)
         Me.lblPort.TabIndex = 0
+        Me.lblPort.Text = "OPN-2001 on"
+        '
+        'cbPort
+        '
+        Me.cbPort.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cbPort.Location = New System.Drawing.Point(98, 9)
+        Me.cbPort.Name = "cbPort"
+        Me.cbPort.Size = New System.Drawing.Size(121, 21)
+        Me.cbPort.TabIndex = 4
         '
         'lblmsg
         '
@@ -67,6 +77,7 @@ Partial Class frmDataTransfer_OPN
         Me.Controls.Add(Me.btnDownload)
         Me.Controls.Add(Me.lblmsg)
         Me.Controls.Add(Me.lblPort)
+        Me.Controls.Add(Me.cbPort)
         Me.CancelButton = Me.btnClose
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
         Me.MaximizeBox = False
@@ -79,6 +90,7 @@ Partial Class frmDataTransfer_OPN
 
     End Sub
     Friend WithEvents lblPort As System.Windows.Forms.Label
+    Friend WithEvents cbPort As System.Windows.Forms.ComboBox
     Friend WithEvents lblmsg As System.Windows.Forms.Label
     Friend WithEvents btnDownload As System.Windows.Forms.Button
     Friend WithEvents btnClose As System.Windows.Forms.Button

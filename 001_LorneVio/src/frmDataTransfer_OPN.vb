@@ -2,20 +2,35 @@ Imports System.IO
 Imports Opticon.csp2.net
 
 ''' <summary>
-''' Downloads the scans stored in an Opticon OPN-2001 on COM port config.OPN_USB_COMport, saves
-''' them as a stock movement data file in config.OPN_SM_Path, clears the scanner and stores the
-''' scans as movements (not in DEMO mode; the file can be imported later).
+''' Downloads the scans stored in an Opticon OPN-2001 on the COM port chosen in cbPort (saved as
+''' config.OPN_USB_COMport, 0 = not selected), saves them as a stock movement data file in
+''' config.OPN_SM_Path, clears the scanner and stores the scans as movements (not in DEMO mode;
+''' the file can be imported later).
 ''' </summary>
 Public Class frmDataTransfer_OPN
 
     Private Sub frmDataTransfer_OPN_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        lblPort.Text = "OPN-2001 on COM" & config.OPN_USB_COMport.ToString
+        cbPort.Items.Add("Not selected")
+        ' Index n holds "COMn", so the index is the port number.
+        For n As Integer = 1 To 255
+            cbPort.Items.Add("COM" & n.ToString)
+        Next
+        cbPort.SelectedIndex = IIf(config.OPN_USB_COMport > 0 And config.OPN_USB_COMport <= 255, config.OPN_USB_COMport, 0)
         lblmsg.Text = ""
         Hourglass(False)
     End Sub
 
+    Private Sub cbPort_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbPort.SelectedIndexChanged
+        config.OPN_USB_COMport = cbPort.SelectedIndex
+        WriteINIfile()
+    End Sub
+
     Private Sub btnDownload_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDownload.Click
         Try
+            If config.OPN_USB_COMport = 0 Then
+                MsgBox("No communications port selected!", vbExclamation + vbOKOnly, "Communications error")
+                Exit Sub
+            End If
             If Csp2.Init(config.OPN_USB_COMport) <> 0 Then
                 MsgBox("No OPN-2001 found on COM" & config.OPN_USB_COMport.ToString & "!", MsgBoxStyle.Exclamation, "Communications error")
                 Exit Sub

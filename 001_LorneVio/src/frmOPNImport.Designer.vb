@@ -23,6 +23,8 @@ Partial Class frmOPNImport
         Me.lblStatus = New System.Windows.Forms.Label
         Me.btnImport = New System.Windows.Forms.Button
         Me.btnClose = New System.Windows.Forms.Button
+        Me.btnFolder = New System.Windows.Forms.Button
+        Me.FolderBrowserDialog1 = New System.Windows.Forms.FolderBrowserDialog
         Me.SuspendLayout()
         '
         'lbFiles
@@ -58,11 +60,21 @@ Partial Class frmOPNImport
         Me.btnClose.UseVisualStyleBackColor = True
         Me.btnClose.DialogResult = System.Windows.Forms.DialogResult.Cancel
         '
+        'btnFolder
+        '
+        Me.btnFolder.Location = New System.Drawing.Point(12, 262)
+        Me.btnFolder.Name = "btnFolder"
+        Me.btnFolder.Size = New System.Drawing.Size(90, 26)
+        Me.btnFolder.TabIndex = 4
+        Me.btnFolder.Text = "Folder..."
+        Me.btnFolder.UseVisualStyleBackColor = True
+        '
         'frmOPNImport
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(400, 300)
+        Me.Controls.Add(Me.btnFolder)
         Me.Controls.Add(Me.btnClose)
         Me.Controls.Add(Me.btnImport)
         Me.Controls.Add(Me.lblStatus)
@@ -83,4 +95,6 @@ Partial Class frmOPNImport
     Friend WithEvents lblStatus As System.Windows.Forms.Label
     Friend WithEvents btnImport As System.Windows.Forms.Button
     Friend WithEvents btnClose As System.Windows.Forms.Button
+    Friend WithEvents btnFolder As System.Windows.Forms.Button
+    Friend WithEvents FolderBrowserDialog1 As System.Windows.Forms.FolderBrowserDialog
 End Class

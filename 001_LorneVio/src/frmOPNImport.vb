@@ -1,8 +1,8 @@
 Imports System.IO
 
 ''' <summary>
-''' Imports a stock movement data file from config.OPN_SM_Path: the scans are stored as movements
-''' under the operator, reference and direction asked for in frmAutoEntry.
+''' Imports a stock movement data file from config.OPN_SM_Path (chosen with Folder...): the scans
+''' are stored as movements under the operator, reference and direction asked for in frmAutoEntry.
 ''' </summary>
 Public Class frmOPNImport
 
@@ -13,6 +13,18 @@ Public Class frmOPNImport
             lbFiles.Items.Add(Path.GetFileName(f))
         Next
         lblStatus.Text = lbFiles.Items.Count.ToString & " files in " & config.OPN_SM_Path
+    End Sub
+
+    Private Sub btnFolder_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFolder.Click
+        With FolderBrowserDialog1
+            .Description = "Please select the stock movement data file folder..."
+            .SelectedPath = config.OPN_SM_Path.Trim()
+            If .ShowDialog = Windows.Forms.DialogResult.OK Then
+                config.OPN_SM_Path = .SelectedPath
+                WriteINIfile()
+                frmOPNImport_Load(sender, e)
+            End If
+        End With
     End Sub
 
     Private Sub btnImport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnImport.Click, lbFiles.DoubleClick

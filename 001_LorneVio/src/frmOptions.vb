@@ -203,6 +203,19 @@ Public Class frmOptions
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         On Error Resume Next
 
+        If chkShowImages.Checked Then
+            If tbImageFolder.Text.Trim() = "" Then
+                MsgBox("Show Images has been enabled, but you have not specified where the images are located!", MsgBoxStyle.Exclamation, Me.Text + " Error")
+                tbImageFolder.Focus()
+                Exit Sub
+            End If
+            If Not Directory.Exists(tbImageFolder.Text.Trim()) Then
+                MsgBox("The image location specified does not exist!", MsgBoxStyle.Exclamation, Me.Text + " Error")
+                tbImageFolder.Focus()
+                Exit Sub
+            End If
+        End If
+
         Select Case cbServerType.SelectedIndex
             ' Only the selected server type is validated, but the fields for both types are saved
             ' below.
@@ -263,16 +276,6 @@ Public Class frmOptions
         ' ImageFolder is updated only while images are shown; otherwise the previous folder stays
         ' in config.
         If config.ShowImages Then
-            If tbImageFolder.Text.Trim() = "" Then
-                MsgBox("Show Images has been enabled, but you have not specified where the images are located!", MsgBoxStyle.Exclamation, Me.Text + " Error")
-                tbImageFolder.Focus()
-                Exit Sub
-            End If
-            If Not Directory.Exists(tbImageFolder.Text.Trim()) Then
-                MsgBox("The image location specified does not exist!", MsgBoxStyle.Exclamation, Me.Text + " Error")
-                tbImageFolder.Focus()
-                Exit Sub
-            End If
             config.ImageFolder = tbImageFolder.Text.Trim()
         End If
 
