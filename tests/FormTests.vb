@@ -235,6 +235,7 @@ Public Class FormTests
         Assert.Equal(2D, Scalar("SELECT Quantity FROM Products WHERE ProductCode = 'B2'"))
         Assert.True(ReadINIfile())
         Assert.Equal(folder, config.OPN_SM_Path)
+        Directory.Delete(folder, True)
     End Sub
 
     <Fact>
