@@ -14,7 +14,7 @@ Public Class Dialogs
     Private WithEvents timer As New Timer With {.Interval = 50, .Enabled = True}
 
     Public Sub [On](Of T As Form)(ByVal handler As Action(Of T))
-        handlers(GetType(T)) = Sub(f) handler(CType(f, T))
+        [On](GetType(T), Sub(f) handler(CType(f, T)))
     End Sub
 
     ' For a dialog whose form class is the framework's own (a FolderBrowserDialog's form).

@@ -21,6 +21,8 @@ Public Class frmDataTransfer_OPN
     End Sub
 
     Private Sub cbPort_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbPort.SelectedIndexChanged
+        ' Filling the list in Load selects the saved port, which needs no write.
+        If cbPort.SelectedIndex = config.OPN_USB_COMport Then Exit Sub
         config.OPN_USB_COMport = cbPort.SelectedIndex
         WriteINIfile()
     End Sub
