@@ -76,7 +76,11 @@ Module Export
                     frm.Show()
                     ProcessingAbort = False
                     For Each dr As DataRow In ds.Tables("Export").Rows
-                        If ProcessingAbort Then Exit Function
+                        If ProcessingAbort Then
+                            frm.Close()
+                            cn.Close()
+                            Exit Function
+                        End If
 
                         sql = "INSERT INTO " & table & " ([ProductCode], " & _
                                                           "[ProductCode2], " & _
@@ -98,9 +102,9 @@ Module Export
                         sql = sql & "'" & dr.Item("ProductCode2").ToString.Replace("'", "''") & "',"
                         sql = sql & "'" & dr.Item("LongDescription").ToString.Replace("'", "''") & "',"
                         sql = sql & "'" & dr.Item("ShortDescription").ToString.Replace("'", "''") & "',"
-                        sql = sql & "" & dr.Item("BuyPrice") & ","
-                        sql = sql & "" & dr.Item("SellPrice") & ","
-                        sql = sql & "" & dr.Item("MinStockLevel") & ","
+                        sql = sql & SqlNumber(dr.Item("BuyPrice")) & ","
+                        sql = sql & SqlNumber(dr.Item("SellPrice")) & ","
+                        sql = sql & SqlNumber(dr.Item("MinStockLevel")) & ","
                         sql = sql & "'" & dr.Item("SupplierCode").ToString.Replace("'", "''") & "',"
                         sql = sql & "'" & dr.Item("ProductGroup").ToString.Replace("'", "''") & "',"
                         sql = sql & "'" & dr.Item("Zone").ToString.Replace("'", "''") & "',"
@@ -108,8 +112,8 @@ Module Export
                         sql = sql & "'" & dr.Item("AF2").ToString.Replace("'", "''") & "',"
                         sql = sql & "'" & dr.Item("AF3").ToString.Replace("'", "''") & "',"
                         sql = sql & "'" & dr.Item("AF4").ToString.Replace("'", "''") & "',"
-                        sql = sql & "" & dr.Item("Quantity") & ","
-                        sql = sql & "" & dr.Item("Consumable") & ")"
+                        sql = sql & SqlNumber(dr.Item("Quantity")) & ","
+                        sql = sql & SqlNumber(dr.Item("Consumable")) & ")"
                         cmd.CommandText = sql
                         cmd.ExecuteNonQuery()
                         rowcount = rowcount + 1
@@ -141,7 +145,10 @@ Module Export
                     ProcessingAbort = False
                     Dim line As String = ""
                     For Each dr As DataRow In ds.Tables("Export").Rows
-                        If ProcessingAbort Then Exit Function
+                        If ProcessingAbort Then
+                            frm.Close()
+                            Exit Function
+                        End If
                         line = ""
 
                         Dim i As Integer
@@ -150,18 +157,18 @@ Module Export
                             Dim v As String
                             Select Case System.Type.GetTypeCode(dr.Item(i).GetType)
                                 Case TypeCode.Empty, TypeCode.DBNull
-                                    line = line & ","
+                                    If i > 0 Then line = line & ","
 
                                 Case TypeCode.Double, TypeCode.Decimal
-                                    If line.Length > 0 Then line = line & ","
+                                    If i > 0 Then line = line & ","
                                     line = line & dr.Item(i).ToString
 
                                 Case TypeCode.String
                                     ' Escape any existing quotes with another set of quotes
                                     v = dr.Item(i).ToString.Replace("""", """""")
-                                    ' If there's a comma in this field then surround the WHOLE string with double quotes (""")
-                                    If InStr(v, ",") > 0 Then v = """" & v & """"
-                                    If line.Length > 0 Then line = line & ","
+                                    ' If there's a comma or a quote in this field then surround the WHOLE string with double quotes (""")
+                                    If InStr(v, ",") > 0 Or InStr(v, """") > 0 Then v = """" & v & """"
+                                    If i > 0 Then line = line & ","
                                     line = line & v.Trim
                             End Select
                         Next
@@ -184,9 +191,10 @@ Module Export
         Catch ex As Exception
             Common.Hourglass(False)
             MsgBox(ex.Message, MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, "Export error!")
+        Finally
+            CloseDB()
+            Common.Hourglass(False)
         End Try
-        CloseDB()
-        Common.Hourglass(False)
 
     End Function
 
@@ -259,7 +267,11 @@ Module Export
                     frm.Show()
                     ProcessingAbort = False
                     For Each dr As DataRow In ds.Tables("Export").Rows
-                        If ProcessingAbort Then Exit Function
+                        If ProcessingAbort Then
+                            frm.Close()
+                            cn.Close()
+                            Exit Function
+                        End If
 
                         sql = "INSERT INTO " & table & " ([Type], " & _
                                                           "[OpID], " & _
@@ -283,7 +295,7 @@ Module Export
                         sql = sql & "'" & dr.Item("RefNo").ToString.Replace("'", "''") & "',"
                         sql = sql & "'" & dr.Item("ProductCode").ToString.Replace("'", "''") & "',"
                         sql = sql & "'" & dr.Item("SerialNo").ToString.Replace("'", "''") & "',"
-                        sql = sql & "" & dr.Item("Quantity") & ","
+                        sql = sql & SqlNumber(dr.Item("Quantity")) & ","
                         sql = sql & "'" & dr.Item("DTS").ToString & "'"
                         sql = sql & ")"
                         cmd.CommandText = sql
@@ -317,7 +329,10 @@ Module Export
                     ProcessingAbort = False
                     Dim line As String = ""
                     For Each dr As DataRow In ds.Tables("Export").Rows
-                        If ProcessingAbort Then Exit Function
+                        If ProcessingAbort Then
+                            frm.Close()
+                            Exit Function
+                        End If
                         line = ""
 
                         Dim i As Integer
@@ -325,10 +340,10 @@ Module Export
                         For i = 0 To dr.ItemArray.Length - 1
                             Select Case System.Type.GetTypeCode(dr.Item(i).GetType)
                                 Case TypeCode.Empty, TypeCode.DBNull
-                                    line = line & ","
+                                    If i > 0 Then line = line & ","
 
                                 Case TypeCode.Double, TypeCode.Decimal
-                                    If line.Length > 0 Then line = line & ","
+                                    If i > 0 Then line = line & ","
                                     If i = 0 Then
                                         ' Transaction Type
                                         Select Case Val(dr.Item(i).ToString)
@@ -346,9 +361,9 @@ Module Export
                                 Case TypeCode.DateTime, TypeCode.String
                                     ' Escape any existing quotes with another set of quotes
                                     Dim v As String = dr.Item(i).ToString.Replace("""", """""")
-                                    ' If there's a comma in this field then surround the WHOLE string with double quotes (""")
-                                    If InStr(v, ",") > 0 Then v = """" & v.Trim & """"
-                                    If line.Length > 0 Then line = line & ","
+                                    ' If there's a comma or a quote in this field then surround the WHOLE string with double quotes (""")
+                                    If InStr(v, ",") > 0 Or InStr(v, """") > 0 Then v = """" & v.Trim & """"
+                                    If i > 0 Then line = line & ","
                                     line = line & v.Trim
                             End Select
                         Next
@@ -371,9 +386,10 @@ Module Export
         Catch ex As Exception
             Common.Hourglass(False)
             MsgBox(ex.Message, MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, "Export error!")
+        Finally
+            CloseDB()
+            Common.Hourglass(False)
         End Try
-        CloseDB()
-        Common.Hourglass(False)
 
     End Function
 
@@ -442,7 +458,11 @@ Module Export
                     frm.Show()
                     ProcessingAbort = False
                     For Each dr As DataRow In ds.Tables("Export").Rows
-                        If ProcessingAbort Then Exit Function
+                        If ProcessingAbort Then
+                            frm.Close()
+                            cn.Close()
+                            Exit Function
+                        End If
 
                         sql = "INSERT INTO " & table & " ([ProductCode], " & _
                                                           "[Quantity], " & _
@@ -450,7 +470,7 @@ Module Export
 
                         sql = sql & "VALUES ('"
                         sql = sql & dr.Item("ProductCode").ToString.Replace("'", "''") & "',"
-                        sql = sql & "" & dr.Item("Quantity") & ","
+                        sql = sql & SqlNumber(dr.Item("Quantity")) & ","
                         sql = sql & "'" & dr.Item("DTS").ToString & "'"
                         sql = sql & ")"
                         cmd.CommandText = sql
@@ -484,7 +504,10 @@ Module Export
                     ProcessingAbort = False
                     Dim line As String = ""
                     For Each dr As DataRow In ds.Tables("Export").Rows
-                        If ProcessingAbort Then Exit Function
+                        If ProcessingAbort Then
+                            frm.Close()
+                            Exit Function
+                        End If
                         line = ""
 
                         Dim i As Integer
@@ -492,7 +515,7 @@ Module Export
                             Dim v As String = ""
                             Select Case System.Type.GetTypeCode(dr.Item(i).GetType)
                                 Case TypeCode.Empty, TypeCode.DBNull
-                                    v = ","
+                                    v = ""
 
                                 Case TypeCode.Double, TypeCode.Decimal
                                     v = dr.Item(i).ToString
@@ -500,8 +523,8 @@ Module Export
                                 Case TypeCode.DateTime, TypeCode.String
                                     ' Escape any existing quotes with another set of quotes
                                     Dim s As String = dr.Item(i).ToString.Replace("""", """""")
-                                    ' If there's a comma in this field then surround the WHOLE string with double quotes (""")
-                                    If InStr(s, ",") > 0 Then s = """" & s & """"
+                                    ' If there's a comma or a quote in this field then surround the WHOLE string with double quotes (""")
+                                    If InStr(s, ",") > 0 Or InStr(s, """") > 0 Then s = """" & s & """"
                                     v = s
                             End Select
                             Dim c As String = ds.Tables("Export").Columns(i).ColumnName.ToUpper
@@ -529,10 +552,20 @@ Module Export
         Catch ex As Exception
             Common.Hourglass(False)
             MsgBox(ex.Message, MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, "Export error!")
+        Finally
+            CloseDB()
+            Common.Hourglass(False)
         End Try
-        CloseDB()
-        Common.Hourglass(False)
 
+    End Function
+
+    ''' <summary>
+    ''' A number as a literal for the spreadsheet's INSERT: NULL when it is empty, and with a point
+    ''' as the decimal separator whatever the culture.
+    ''' </summary>
+    Private Function SqlNumber(ByVal value As Object) As String
+        If IsDBNull(value) Then Return "NULL"
+        Return Convert.ToString(value, Globalization.CultureInfo.InvariantCulture)
     End Function
 
 End Module
