@@ -89,13 +89,15 @@ Public Class EModemTests
     End Sub
 
     <Fact>
-    Public Sub BusyNumberEndsInEModemAbort()
-        Using d As New Device("-", "--modem", "--busy=555")
-            Dim em As EModem = NewModemCall(d, "555")
-            em.DialAttempts = 1
-            Assert.Equal("ABORT", Device.Run(em))
-            Assert.Equal("Busy", em.ErrorMessage)
-        End Using
+    Public Sub BusyOrRefusedNumberEndsInEModemAbort()
+        For Each reply As String() In {New String() {"--busy=555", "Busy"}, New String() {"--error=555", "Dial Error"}}
+            Using d As New Device("-", "--modem", reply(0))
+                Dim em As EModem = NewModemCall(d, "555")
+                em.DialAttempts = 1
+                Assert.Equal("ABORT", Device.Run(em))
+                Assert.Equal(reply(1), em.ErrorMessage)
+            End Using
+        Next
     End Sub
 
 End Class

@@ -1117,8 +1117,9 @@ Public Class EModem
                     EndOfFile = True
                 Else
                     ' Percentage of bytes read so far. For example, 256 of a 1000-byte file gives
-                    ' 26 (25.6 rounded).
-                    ProgressBar1.Value = ((ByteCount * 100) / filesize)
+                    ' 26 (25.6 rounded). The padded last block counts past the file size, so it
+                    ' stops at 100.
+                    ProgressBar1.Value = Math.Min(100, CInt((ByteCount * 100) / filesize))
                     TXdata = CreateDataPacket(DataBlock, PacketCount)
                     SerialPort1Write(TXdata)
                 End If
@@ -1631,11 +1632,11 @@ Public Class EModem
             Wait(100)
             SerialPort1.DiscardInBuffer()
             SerialPort1.DiscardOutBuffer()
-            SendMessage = True
+            SendMessage = False
             Exit Function
         End If
 
-        ' On NO, TIME or BUSY replies ModemBuf is kept, so PlaceCall can tell which one arrived.
+        ' On ERROR, NO, TIME or BUSY replies ModemBuf is kept, so PlaceCall can tell which one arrived.
         SerialPort1.DiscardInBuffer()
         SerialPort1.DiscardOutBuffer()
         SendMessage = False

@@ -10,9 +10,10 @@
 '   upload        it answers the PC's Chr(&H15) + size with Chr(&H1C), checks each packet the same
 '                 way with ACK/NAK and, at Chr(4), saves the first size bytes as UPLOAD.DAT
 ' With --modem a Hayes modem stands in front of it: AT commands get OK, ATD<number> gets CONNECT
-' (BUSY for --busy=<number>, NO CARRIER for --nocarrier=<number>), --ring calls the PC once it has
-' set auto answer (RING, then CONNECT), and the call ends when the PC closes the port.
-' Usage: mono Devices.exe LINK SENDFILE SAVEFOLDER [--modem [--ring] [--busy=N] [--nocarrier=N]]
+' (BUSY for --busy=<number>, NO CARRIER for --nocarrier=<number>, ERROR for --error=<number>),
+' --ring calls the PC once it has set auto answer (RING, then CONNECT), and the call ends when
+' the PC closes the port.
+' Usage: mono Devices.exe LINK SENDFILE SAVEFOLDER [--modem [--ring] [--busy=N] [--nocarrier=N] [--error=N]]
 ' (SENDFILE "-" offers nothing)
 Imports System.IO
 Imports System.Runtime.InteropServices
@@ -141,6 +142,8 @@ Module Terminal
                 Send(vbCrLf & "BUSY" & vbCrLf)
             ElseIf args.Contains("--nocarrier=" & number) Then
                 Send(vbCrLf & "NO CARRIER" & vbCrLf)
+            ElseIf args.Contains("--error=" & number) Then
+                Send(vbCrLf & "ERROR" & vbCrLf)
             Else
                 Send(vbCrLf & "CONNECT 9600" & vbCrLf)
                 Return True
