@@ -82,6 +82,18 @@ Public Class DataTests
         Assert.Equal("Part two, renamed", Scalar("SELECT LongDescription FROM Products WHERE ProductCode = 'P2'"))
         Assert.Equal(99D, Scalar("SELECT Quantity FROM Products WHERE ProductCode = 'P2'"))
         Assert.Equal(1L, Scalar("SELECT COUNT(*) FROM Transactions WHERE ProductCode = 'P2' AND TRXType = 5 AND Quantity = 99"))
+
+        ' Quoted field names lose their quotes, and a quantity reads the same whatever the culture.
+        Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            Assert.Equal(Import_RV.OK, ImportCsv({"""Code"",""Name"",""Quantity""", "P3,Part three,12.0"}))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
+        Assert.Equal("Part three", Scalar("SELECT LongDescription FROM Products WHERE ProductCode = 'P3'"))
+        Assert.Equal(12D, Scalar("SELECT Quantity FROM Products WHERE ProductCode = 'P3'"))
+        Assert.Equal(1L, Scalar("SELECT COUNT(*) FROM Transactions WHERE ProductCode = 'P3' AND TRXType = 5 AND Quantity = 12"))
     End Sub
 
     <Fact>

@@ -216,6 +216,7 @@ Module ExcelImport
                         Case Else
                             Dim QueryOverwrite As New frmOverwriteQuery
                             dialog_result = QueryOverwrite.ShowDialog()
+                            QueryOverwrite.Dispose()
                             ' Any other result leaves PL unchanged, so the loop shows the question
                             ' again.
                             Select Case dialog_result
@@ -237,6 +238,7 @@ Module ExcelImport
                     ' present table to the user with data that has been read in for final confirmation prior to committing to the database.
                     Dim Conf As New frmConfirmImport
                     dialog_result = Conf.ShowDialog()
+                    Conf.Dispose()
                     ' Any other result leaves PL at CONFIRM and shows the form again.
                     Select Case dialog_result
                         Case DialogResult.OK
@@ -261,15 +263,6 @@ Module ExcelImport
 
             End Select
         Loop
-
-        ' This runs only after the user confirmed. The table is emptied before the sheet rows are
-        ' read, so everything below works against an empty Products table.
-        If ImportDetails.ImportOverwrites Then
-            ' clear the products table
-            If Not DBStuff.ClearProducts Then
-                GoTo finished
-            End If
-        End If
 
         Dim vFields() As String
         Dim intCtr, RecordCtr, SkipCtr, lastRecord As Integer
@@ -303,6 +296,16 @@ Module ExcelImport
 
         If Not OpenDB() Then GoTo finished
 
+        ' This runs only after the user confirmed, the sheet rows were read and the database
+        ' opened, so a failure before here leaves the products as they were. Everything below
+        ' works against an empty Products table.
+        If ImportDetails.ImportOverwrites Then
+            ' clear the products table
+            If Not DBStuff.ClearProducts Then
+                GoTo finished
+            End If
+        End If
+
         ' Reset before the loop so an abort flag left over from an earlier run does not stop this
         ' one at the first row.
         ProcessingAbort = False
@@ -333,7 +336,10 @@ Module ExcelImport
 
             ' An abort jumps past the summary, so the result stays FAIL while rows already written
             ' remain in the database.
-            If ProcessingAbort Then GoTo finished
+            If ProcessingAbort Then
+                progress.Close()
+                GoTo finished
+            End If
 
             sExInsUpd = ""
             sDBInsert = "" ' INSERT INTO Products (ProductCode, ProductDesc, Quantity) VALUES ('WHAT','EVER','DOH')
@@ -474,7 +480,7 @@ get_out:
                     End If
                 Catch ex As System.Data.SqlClient.SqlException
                     If ex.Errors.Count > 0 Then
-                        If ex.Errors(0).Number = 25016 Then
+                        If ex.Errors(0).Number = 2627 Or ex.Errors(0).Number = 2601 Then
                             ' PRIMARY KEY duplicate error!
                             progress.Close()
                             MsgBox("You have got a duplicate entry in your import file at line " & (lastRecord + 1).ToString & " which is mapped to the ProductCode field." & vbCrLf & vbCrLf & ex.Message, _

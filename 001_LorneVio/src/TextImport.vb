@@ -261,7 +261,10 @@ Module TextImport
                 pfrm.pb1.Refresh()
                 pfrm.Refresh()
 
-                If ProcessingAbort Then GoTo ImportFail
+                If ProcessingAbort Then
+                    pfrm.Close()
+                    GoTo ImportFail
+                End If
 
                 ' Rebuilt for each row. pvals holds the values in placeholder order, so pvals(k)
                 ' binds to @pk in both vlist and ulist.
@@ -340,7 +343,7 @@ Module TextImport
                                                 ' name, compared case-insensitively, not by its
                                                 ' destination.
                                                 If parts(1).ToString.ToUpper = "QUANTITY" Then
-                                                    StockQty = CDbl(ITEM)
+                                                    StockQty = SQLItem
                                                     IsQty = True
                                                 End If
                                         End Select
@@ -422,7 +425,7 @@ SkipCheck:
                         GoTo line_ok
                     Catch ex As SqlException
                         If ex.Errors.Count > 0 Then
-                            If ex.Errors(0).Number = 25016 Then  ' duplicate key
+                            If ex.Errors(0).Number = 2627 Or ex.Errors(0).Number = 2601 Then  ' duplicate key
                                 pfrm.Close()
                                 MsgBox("You have got a duplicate entry in your import file at line " & (lines + 1).ToString & " which is mapped to the ProductCode field." & ControlChars.NewLine & ControlChars.NewLine & ex.Message, MsgBoxStyle.Critical, "Import INSERT error!")
                                 GoTo ImportEnd

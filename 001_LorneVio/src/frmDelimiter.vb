@@ -93,9 +93,14 @@ Public Class frmDelimiter
                             Next
                         Else
                             For c = 0 To arr.Length - 1
+                                ' A quoted name loses its quotes as a quoted field does below.
                                 ' Duplicate header names make Columns.Add throw a
                                 ' DuplicateNameException, which lands in the Catch below.
-                                dt.Columns.Add(arr(c).ToString, Type.GetType("System.String"))
+                                Dim name As String = arr(c).ToString
+                                If Strings.Left(name, 1) = """" And Strings.Right(name, 1) = """" Then
+                                    name = Mid(name, 2, name.Length - 2)
+                                End If
+                                dt.Columns.Add(name.Replace("""""", """"), Type.GetType("System.String"))
                             Next
                             Continue For
                         End If

@@ -30,6 +30,7 @@ Public Class frmFieldMapping
         End Get
         Set(ByVal Value As String())
             'obvious that we have opened a file read into this form
+            l_src_columns = Value
             With lvsrc
                 .Items.Clear()
                 ' Every value becomes an unmapped source field row.
@@ -49,6 +50,7 @@ Public Class frmFieldMapping
         Set(ByVal Value As String())
             'destination database fields which are optional
             '=================
+            l_dest_columns = Value
             With lvdest
                 .Items.Clear()
                 For Each s As String In Value
