@@ -87,6 +87,15 @@ Public Class ReportTests
         Dim t As DataTable = RunReport(8, Sub(r) Return, criteria)
         Assert.Equal("C", Codes(t))
         Assert.Equal(3D, CDec(t.Rows(0)("Difference")))
+
+        ' A movement type chosen for another report does not reach an items-on-site variant.
+        t = RunReport(10, Sub(r)
+                              r.cbReportType.SelectedIndex = 3
+                              r.cbType.SelectedIndex = 1
+                              r.cbReportType.SelectedIndex = 10
+                          End Sub, criteria)
+        Assert.Equal("C", Codes(t))
+        Assert.Equal(3D, CDec(t.Rows(0)("Difference")))
     End Sub
 
     <Fact>

@@ -1709,7 +1709,7 @@ TheEnd:
 
             ' cbType stays off because the query sums IN and OUT in separate columns; a type
             ' filter would force one of the two sums to zero.
-            Case ReportTypes.ITEMS_ON_SITE
+            Case ReportTypes.ITEMS_ON_SITE, ReportTypes.ITEMS_ON_SITE_CONSUMABLE_ONLY, ReportTypes.ITEMS_ON_SITE_NON_CONSUMABLE_ONLY
                 'enable the latter controls
                 lblGroup.Enabled = True
                 lblZone.Enabled = True
