@@ -66,6 +66,33 @@ Public Class FormTests
     End Sub
 
     <Fact>
+    Public Sub RepairReportsTheUpdatesOnlyWhenTheStructureUpdateWorks()
+        TestDb.Fresh()
+        ' A transactions table with a row and no ProductCode: the NOT NULL column cannot be added.
+        Dim broken As String = Path.Combine(Path.GetTempPath(), "lv" & Guid.NewGuid.ToString("N") & ".sdf")
+        Using engine As New Data.SqlServerCe.SqlCeEngine("Data Source=" & broken)
+            engine.CreateDatabase()
+        End Using
+        Using cn As New Data.SqlServerCe.SqlCeConnection("Data Source=" & broken)
+            cn.Open()
+            Call New Data.SqlServerCe.SqlCeCommand("CREATE TABLE Transactions (TRXType NUMERIC(18,0) NOT NULL)", cn).ExecuteNonQuery()
+            Call New Data.SqlServerCe.SqlCeCommand("INSERT INTO Transactions (TRXType) VALUES (1)", cn).ExecuteNonQuery()
+        End Using
+        ' The file dialog starts on the active database, so that is the one chosen.
+        config.SQLCE_DBPath = broken
+        Dim f As New frmOptions
+        Using d As New Dialogs
+            d.On(GetType(CommonDialog).Assembly.GetType("System.Windows.Forms.CommonDialog+DialogForm"),
+                 Sub(dialog) dialog.Controls.OfType(Of Button).Single(Function(b) b.Text = "Open").PerformClick())
+            f.Show()
+            f.btnRepair.PerformClick()
+            Assert.Contains("Database repair successful.", d.Messages)
+            Assert.DoesNotContain("Database updates successful.", d.Messages)
+            f.btnCancel.PerformClick()
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub SearchWithSeveralHitsShowsTheChosenProductAndSavesAQuantityChange()
         TestDb.Fresh()
         AddProduct("S1", 1)
@@ -92,6 +119,16 @@ Public Class FormTests
             p.txtQuantity.Text = "9"
             Assert.True(p.tsbSave.Enabled)
             p.tsbSave.PerformClick()
+
+            ' A save the database refuses keeps the edits and stores no adjustment, from Save and
+            ' from the question a new search asks first.
+            Scalar("CREATE TRIGGER refuse BEFORE UPDATE OF LongDescription ON Products BEGIN SELECT RAISE(ABORT, 'refused'); END")
+            p.txtQuantity.Text = "11"
+            p.tsbSave.PerformClick()
+            p.tsbSearch.Text = "X1"
+            p.tsbSearchbtn.PerformClick()
+            Assert.Equal("11", p.txtQuantity.Text)
+            d.Answer = DialogResult.No
             p.Close()
         End Using
         Assert.Equal(9D, Scalar("SELECT Quantity FROM Products WHERE ProductCode = 'S2'"))
@@ -180,6 +217,18 @@ Public Class FormTests
         config.OPN_USB_COMport = 0
         config.OPN_SM_Path = Path.GetTempPath()
         LicenceInfo = New LicenceStructure With {.Modules = 4, .Expired = "0"}
+        ' The picture picker's OPN-2001 picture opens the same transfer screen.
+        Using picker As New Dialogs
+            Dim opened As Boolean
+            picker.On(Of frmDataTransfer_OPN)(Sub(f)
+                                                  opened = True
+                                                  f.Close()
+                                              End Sub)
+            Dim s As New frmSelectTerminal_IMG
+            s.Show()
+            GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(s.pctOPN2001, {EventArgs.Empty})
+            Assert.True(opened)
+        End Using
         Using d As New Dialogs
             d.On(Of frmAutoEntry)(Sub(f)
                                       f.tbOperatorID.Text = "OP2"

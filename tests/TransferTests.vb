@@ -33,6 +33,22 @@ Public Class TransferTests
                 Application.DoEvents()
             Loop
             Assert.Equal({"ASK,1,1,1,1,0,0,0,0,1,1", "T1,,"}, File.ReadAllLines(upload))
+
+            ' An upload file that cannot be made leaves both buttons for another try.
+            until = Now.AddSeconds(30)
+            Do While Not f.btnUpload.Visible AndAlso Now < until
+                Application.DoEvents()
+            Loop
+            Dim made As String = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "/ERS/LorneVio/UPLOAD.DAT"
+            File.Delete(made)
+            Directory.CreateDirectory(made)
+            Try
+                f.btnUpload.PerformClick()
+            Finally
+                Directory.Delete(made)
+            End Try
+            Assert.Equal("Upload aborted!", d.Messages.Last)
+            Assert.True(f.btnDownload.Visible And f.btnUpload.Visible)
             f.Close()
         End Using
         Assert.Equal(4D, Scalar("SELECT Quantity FROM Products WHERE ProductCode = 'T1'"))

@@ -520,9 +520,9 @@ errorhandler:
         Dim i As Integer
         On Error Resume Next
         For i = LBound(arr) To UBound(arr)
-            parts = arr(i).Split("|"c)
+            parts = (arr(i) & "").Split("|"c)
             If parts.Length > 0 Then
-                If parts(0).ToLower = searchstr.ToLower Then
+                If String.Compare(parts(0), searchstr, True) = 0 Then
                     Return i
                 End If
             End If
@@ -536,7 +536,7 @@ errorhandler:
     End Sub
     Public Function GetScaledImageDimension(ByVal SrcWd As Integer, ByVal SrcHt As Integer, ByVal TgtWd As Integer, ByVal TgtHt As Integer) As Size
         Dim sf As Double
-        If (SrcHt < SrcWd) Then
+        If (SrcWd * TgtHt > SrcHt * TgtWd) Then
             sf = TgtWd / SrcWd
         Else
             sf = TgtHt / SrcHt

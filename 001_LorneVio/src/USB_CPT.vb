@@ -162,7 +162,7 @@ Public Class USB_CPT
 
             If (InStr(UCase(customerDevice), "308") <> 0 Or InStr(UCase(customerDevice), "CP210") <> 0) Then
                 columnPosition1 = InStr(customerDevice, "(COM")
-                columnPosition2 = InStr(customerDevice, ")")
+                columnPosition2 = InStr(columnPosition1 + 1, customerDevice, ")")
                 If columnPosition1 > 0 And columnPosition2 > 0 And (columnPosition2 > columnPosition1) Then
                     ' The "+ 4" skips over "(COM", so only the digits before ")" are read.
                     port = Val(Mid(customerDevice.ToString, columnPosition1 + 4, columnPosition2 - (columnPosition1 + 4)))

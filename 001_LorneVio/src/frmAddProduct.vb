@@ -233,14 +233,14 @@ Public Class frmAddProduct
     End Sub
 
     ''' <summary>
-    ''' Quantity and reorder level accept neither a comma nor the numpad decimal key.
+    ''' Quantity and reorder level accept neither a comma nor a decimal point key.
     ''' </summary>
     Private Sub QtyKeyFilter_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtQuantity.KeyDown, txtReorderLevel.KeyDown
         Select Case e.KeyValue
             Case Keys.Oemcomma
                 e.SuppressKeyPress = True
                 e.Handled = True
-            Case Keys.Decimal
+            Case Keys.Decimal, Keys.OemPeriod
                 e.SuppressKeyPress = True
                 e.Handled = True
         End Select
@@ -313,6 +313,7 @@ Public Class frmAddProduct
                                 sz = GetScaledImageDimension(img.Size.Width, img.Size.Height, pctProductImage.Size.Width, pctProductImage.Size.Height)
                                 bm = New Bitmap(img, sz.Width, sz.Height)
                                 pctProductImage.Image = bm
+                                img.Dispose()
                             Else
                                 pctProductImage.Image = img
                             End If

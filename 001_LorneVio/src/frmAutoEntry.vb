@@ -61,7 +61,7 @@ Public Class frmAutoEntry
         ep1.Clear()
 
         With tbOperatorID
-            If .Text.Length = 0 Then
+            If .Text.Trim.Length = 0 Then
                 strError = "Operator ID is missing!"
                 ep1.SetError(tbOperatorID, strError)
                 error_found = True
@@ -76,7 +76,7 @@ Public Class frmAutoEntry
         End With
 
         With tbRefNo
-            If .Text.Length = 0 Then
+            If .Text.Trim.Length = 0 Then
                 strError = "Reference No is missing!"
                 ep1.SetError(tbRefNo, strError)
                 error_found = True

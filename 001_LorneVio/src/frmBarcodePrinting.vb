@@ -397,32 +397,37 @@ Public Class frmBarcodePrinting
         ' The flag is cleared before the loop and checked before each row, so setting it stops the
         ' remaining labels but not the one being sent.
         ProcessingAbort = False
-        For Each dr As DataGridViewRow In dgSearch.SelectedRows
-            If ProcessingAbort Then Exit For
+        Try
+            For Each dr As DataGridViewRow In dgSearch.SelectedRows
+                If ProcessingAbort Then Exit For
 
-            With pf
-                .pb1.Increment(1)
-                .pb1.Invalidate()
-                .lblMessage.Text = "Printing " & pf.pb1.Value.ToString & " of " & pf.pb1.Maximum.ToString
-                .lblMessage.Invalidate()
-                .lblMessage.Refresh()
-                .pb1.Refresh()
-                .Refresh()
-            End With
+                With pf
+                    .pb1.Increment(1)
+                    .pb1.Invalidate()
+                    .lblMessage.Text = "Printing " & pf.pb1.Value.ToString & " of " & pf.pb1.Maximum.ToString
+                    .lblMessage.Invalidate()
+                    .lblMessage.Refresh()
+                    .pb1.Refresh()
+                    .Refresh()
+                End With
 
-            ' Val reads the leading digits and gives 0 for empty or non-numeric text. So "12abc"
-            ' asks for 12 copies and "" asks for 0. The copy count goes into each label command
-            ' rather than repeating the send.
-            rawcmd = BarcodePrinting.ConstructRAW(cbPrinterType.SelectedItem, cbMediaType.SelectedItem, dr, cbLine1, cbLine2, cbLine3, cbLine4, CInt(Val(tbCopies.Text)), fields_selected)
-            ' A row that yields no command is skipped without sending anything to the printer.
-            If rawcmd.Length > 0 Then
-                JobID = "LorneVio label " & pf.pb1.Value.ToString & " of " & pf.pb1.Maximum.ToString
-                RawPrinterHelper.SendStringToPrinter(f.PrinterName, JobID, rawcmd)
-            End If
-            ' This lets the progress form repaint and lets an abort request be processed between
-            ' labels.
-            Application.DoEvents()
-        Next
+                ' Val reads the leading digits and gives 0 for empty or non-numeric text. So "12abc"
+                ' asks for 12 copies and "" asks for 0. The copy count goes into each label command
+                ' rather than repeating the send.
+                rawcmd = BarcodePrinting.ConstructRAW(cbPrinterType.SelectedItem, cbMediaType.SelectedItem, dr, cbLine1, cbLine2, cbLine3, cbLine4, CInt(Val(tbCopies.Text)), fields_selected)
+                ' A row that yields no command is skipped without sending anything to the printer.
+                If rawcmd.Length > 0 Then
+                    JobID = "LorneVio label " & pf.pb1.Value.ToString & " of " & pf.pb1.Maximum.ToString
+                    RawPrinterHelper.SendStringToPrinter(f.PrinterName, JobID, rawcmd)
+                End If
+                ' This lets the progress form repaint and lets an abort request be processed between
+                ' labels.
+                Application.DoEvents()
+            Next
+        Catch ex As Exception
+            ' The form is enabled again and the progress closed below, so the window stays usable.
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Cannot print the labels")
+        End Try
 
         pf.Close()
         pf.Dispose()

@@ -279,6 +279,9 @@ Public Class frmDataTransfer_CPT
             End With
         Else
             Hourglass(False)
+            Me.pnlProgress.Visible = False
+            Me.btnDownload.Visible = True
+            Me.btnUpload.Visible = True
             MsgBox("Upload aborted!", vbCritical + vbOKOnly, "Upload results")
         End If
 

@@ -254,6 +254,7 @@ Public Class frmMain
         'show the form....
         If myChooser.ShowDialog() = DialogResult.Cancel Then
             myChooser.Close()
+            myChooser.Dispose()
             Exit Sub
         End If
 
@@ -278,6 +279,7 @@ Public Class frmMain
         'show the form....
         If myChooser.ShowDialog() = DialogResult.Cancel Then
             myChooser.Close()
+            myChooser.Dispose()
             Exit Sub
         End If
 
@@ -318,6 +320,7 @@ Public Class frmMain
         'show the form....
         If myChooser.ShowDialog() = DialogResult.Cancel Then
             myChooser.Close()
+            myChooser.Dispose()
             Exit Sub
         End If
 
@@ -504,7 +507,10 @@ Public Class frmMain
 
         'init
         myFilter = New frmMovementExport
-        If myFilter.ShowDialog <> Windows.Forms.DialogResult.OK Then Exit Sub
+        If myFilter.ShowDialog <> Windows.Forms.DialogResult.OK Then
+            myFilter.Dispose()
+            Exit Sub
+        End If
         ' WHERE_CLAUSE is read before the filter form is disposed, because the save dialog comes
         ' later.
         myWhere = myFilter.WHERE_CLAUSE
@@ -551,7 +557,10 @@ Public Class frmMain
 
         'init
         myFilter = New frmStocktakeExport
-        If myFilter.ShowDialog <> Windows.Forms.DialogResult.OK Then Exit Sub
+        If myFilter.ShowDialog <> Windows.Forms.DialogResult.OK Then
+            myFilter.Dispose()
+            Exit Sub
+        End If
         myWhere = myFilter.WHERE_CLAUSE
 
         myFilter.Close()

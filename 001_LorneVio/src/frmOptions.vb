@@ -66,8 +66,7 @@ Public Class frmOptions
                     MsgBox("Database repair successful.", MsgBoxStyle.Information, "Repair database result")
 
                     ' The structure update runs only after a successful repair.
-                    UpdateDBStructure_SQLCE(.FileName)
-                    MsgBox("Database updates successful.", MsgBoxStyle.Information, "Update database result")
+                    If UpdateDBStructure_SQLCE(.FileName) Then MsgBox("Database updates successful.", MsgBoxStyle.Information, "Update database result")
 
                 End If
             End If

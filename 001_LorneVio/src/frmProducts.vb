@@ -139,6 +139,7 @@ Public Class frmProducts
         sSQL += cmdsearch
 
         'Set up and run query
+        Err.Clear()
         Select Case Common.config.ServerType
             Case Common.ServerTypes.SQLCE
                 Dim dascn As SqlCeDataAdapter
@@ -156,6 +157,10 @@ Public Class frmProducts
                 dasql.Fill(ds)
                 dasql.Dispose()
         End Select
+        If Err.Number <> 0 Then
+            MsgBox(Err.Description, MsgBoxStyle.Critical, "Search error")
+            Exit Sub
+        End If
 
         'Determin number of results
         count = ds.Tables("SearchResults").Rows.Count
@@ -341,11 +346,11 @@ Public Class frmProducts
                     End With
 
                     ' A failed update turns the result into Cancel, which makes callers keep the
-                    ' user on this screen.
+                    ' user on this screen, and stores no adjustment.
                     If Not UpdateProduct(ps) Then ret = DialogResult.Cancel
 
                     'If quantity is changed then add a 'Setqty' transaction
-                    If Val(ps.Quantity) <> txtQuantity.Tag Then
+                    If ret <> DialogResult.Cancel AndAlso Val(ps.Quantity) <> txtQuantity.Tag Then
                         StoreADJUSTMENT(Common.TRXTypes.StockMovementSETQTY, ps.ProductCode, CInt(Val(ps.Quantity)))
                     End If
 
@@ -493,7 +498,8 @@ Public Class frmProducts
             .Consumable = ckbConsumable.Checked
         End With
 
-        Call UpdateProduct(ps)
+        ' A failed update keeps the edits on screen and stores no adjustment.
+        If Not UpdateProduct(ps) Then Exit Sub
 
         'If quantity is changed then add a 'Setqty' transaction
         If Val(ps.Quantity) <> txtQuantity.Tag Then
@@ -717,9 +723,9 @@ Public Class frmProducts
     Private Sub QtyKeyFilter_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtReorderLevel.KeyDown, txtQuantity.KeyDown
         'Disallow decimal points and commas in quantity fields
         Select Case e.KeyValue
-            ' Quantities are whole numbers, so the comma and numeric-pad decimal keys are both
-            ' blocked.
-            Case 188, 110 ' prevent a comma!
+            ' Quantities are whole numbers, so the comma and both decimal point keys (main
+            ' keyboard 190, numeric pad 110) are blocked.
+            Case 188, 110, 190 ' prevent a comma!
                 e.SuppressKeyPress = True
                 e.Handled = True
         End Select
@@ -809,6 +815,7 @@ Public Class frmProducts
                                 Dim newsize As Size = GetScaledImageDimension(il.Size.Width, il.Size.Height, pctProductImage.Size.Width, pctProductImage.Size.Height)
                                 Dim b As New Bitmap(il, newsize.Width, newsize.Height)
                                 pctProductImage.Image = b
+                                il.Dispose()
 
                             Else
                                 pctProductImage.Image = il

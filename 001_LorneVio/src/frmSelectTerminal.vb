@@ -26,6 +26,8 @@ Public Class frmSelectTerminal
                     Me.Close()
             End Select
         Catch ex As Exception
+            Common.Hourglass(False)
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Transfer Data")
         End Try
 
     End Sub

@@ -36,6 +36,8 @@ Public Class frmSelectTerminal_IMG
 
     Private Sub pctOPN2001_Click(ByVal sender As Object, ByVal e As EventArgs) Handles pctOPN2001.Click
         Common.Hourglass(True)
+        frmDataTransfer_OPN.ShowDialog()
+        frmDataTransfer_OPN.Close()
         Me.Close()
     End Sub
 End Class

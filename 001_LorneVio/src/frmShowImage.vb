@@ -33,6 +33,7 @@ Public Class frmShowImage
                                                                     Me.pctProductImage.Size.Height)
                     Dim resizedImage As Bitmap = New Bitmap(loadedImage, imageSize.Width, imageSize.Height)
                     Me.pctProductImage.Image = resizedImage
+                    loadedImage.Dispose()
                 Else
                     Me.pctProductImage.Image = loadedImage
 
