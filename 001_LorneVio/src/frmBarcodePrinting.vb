@@ -425,7 +425,8 @@ Public Class frmBarcodePrinting
                 Application.DoEvents()
             Next
         Catch ex As Exception
-            ' The form is enabled again and the progress closed below, so the window stays usable.
+            ' The topmost progress closes first so the message shows; the form is enabled again below.
+            pf.Close()
             MsgBox(ex.Message, MsgBoxStyle.Critical, "Cannot print the labels")
         End Try
 

@@ -102,7 +102,8 @@ Public Class frmSelectSheet
             Me.btnOK.Enabled = IIf(NoData, False, True)
 
         Catch ex As Exception
-            ' If Fill fails, the grid is emptied and Next is disabled, so no unread sheet can be chosen.
+            ' If Fill fails, the grid is emptied and Next is disabled, so a sheet that could not be
+            ' read cannot be chosen.
             Me.DataGridView1.DataSource = Nothing
             Me.btnOK.Enabled = False
             MsgBox("Cannot select data from import file!" & vbNewLine & vbNewLine & ex.Message, MsgBoxStyle.Exclamation, " Import error")
