@@ -705,11 +705,11 @@ Public Class EModem
         Dim receive_data As String
         Dim finished As Boolean
         Dim ErrorFlag As Boolean
-        Dim Output As Boolean
+        Dim PacketStarted As Boolean
         Dim CanErrorCount As Short
         Dim outstring As String
         Dim retry As Short
-        Dim ErrorResult As Integer
+        Dim MarkerPos As Integer
 
         ErrorCount = 0
         LastPacketCount = 0
@@ -803,25 +803,25 @@ Public Class EModem
 
                 inputstring = ""
                 '//;
-                Output = False
+                PacketStarted = False
                 Do
                     receive_data = SerialPort1.ReadExisting()
 
                     If Len(receive_data) > 0 Then
 
-                        If Not Output Then
+                        If Not PacketStarted Then
 
                             ' Bytes before the first Chr(1) of a chunk are dropped. Chr(4) is
                             ' looked for only in a chunk that has no Chr(1).
-                            ErrorResult = InStr(1, receive_data, Chr(1))
-                            If ErrorResult > 0 Then
-                                inputstring = Mid$(receive_data, ErrorResult)
-                                Output = True
+                            MarkerPos = InStr(1, receive_data, Chr(1))
+                            If MarkerPos > 0 Then
+                                inputstring = Mid$(receive_data, MarkerPos)
+                                PacketStarted = True
                             Else
-                                ErrorResult = InStr(1, receive_data, Chr(&H4))
-                                If ErrorResult > 0 Then
+                                MarkerPos = InStr(1, receive_data, Chr(&H4))
+                                If MarkerPos > 0 Then
                                     inputstring = Chr(&H4)
-                                    Output = True
+                                    PacketStarted = True
                                 End If
                             End If
                         Else
@@ -1025,11 +1025,6 @@ Public Class EModem
         Dim ErrorCount As Short
         Dim CanErrorCount As Short
 
-        Dim start As Integer
-        Dim stop_counter As Integer
-
-        start = GetTickCount()
-
         finished = True
         EndOfFile = False
         SentOK = False
@@ -1124,7 +1119,6 @@ Public Class EModem
                     SerialPort1Write(TXdata)
                 End If
 
-                start = GetTickCount()
                 TransferTimer.Enabled = False
                 ' The scanner has 3 s to answer each packet.
                 TransferTimer.Interval = 3000 ' used to be 5000
@@ -1138,8 +1132,6 @@ Public Class EModem
                     If Err.Number <> 0 Then Exit Do
                     If Abort Then Exit Do
                 Loop While (TransferTimer.Enabled = True) And (inputstring = "") And Not Abort
-
-                stop_counter = (GetTickCount - start) / 1000
 
                 ' ACK advances to the next block, while NAK and silence count toward the limit of
                 ' four failures in a row. Any other first byte resends the same packet without
@@ -1187,7 +1179,6 @@ Public Class EModem
         FileClose(TXfileno)
         lblmessage.Text = "Upload Complete"
         ProgressBar1.Value = ProgressBar1.Maximum
-        stop_counter = GetTickCount
 
     End Function
 
@@ -1230,28 +1221,28 @@ Public Class EModem
     ''' Builds the packet layout that PacketOK checks, using the same mod 126 plus 1 checksum.
     ''' PacketCount stays in 1..63 here, which matches the receiver's sequence check.
     ''' </summary>
-    Private Function CreateDataPacket(ByVal Output As String, ByRef PacketCount As Short) As String
+    Private Function CreateDataPacket(ByVal DataBlock As String, ByRef PacketCount As Short) As String
         ' revised 07/02/2007
         '///
         On Error Resume Next
         '///
-        Dim output2 As String
-        Dim BuffParity As Integer
+        Dim packet As String
+        Dim checksum As Integer
         Dim IntCounter As Short
 
-        BuffParity = 0
-        For IntCounter = 1 To Len(Output)
-            BuffParity = BuffParity + (Asc(Mid$(Output, IntCounter, 1)))
+        checksum = 0
+        For IntCounter = 1 To Len(DataBlock)
+            checksum = checksum + (Asc(Mid$(DataBlock, IntCounter, 1)))
         Next
 
-        BuffParity = (BuffParity Mod 126)
-        output2 = Chr(&H1)
-        output2 = output2 & Chr(PacketCount)
-        output2 = output2 & Chr(127 - PacketCount)
-        output2 = output2 & Output
-        output2 = output2 & Chr(BuffParity + 1)
+        checksum = (checksum Mod 126)
+        packet = Chr(&H1)
+        packet = packet & Chr(PacketCount)
+        packet = packet & Chr(127 - PacketCount)
+        packet = packet & DataBlock
+        packet = packet & Chr(checksum + 1)
 
-        CreateDataPacket = output2
+        CreateDataPacket = packet
 
 
     End Function
@@ -1323,8 +1314,8 @@ Public Class EModem
     ''' <summary>
     ''' Tries baud rates, sending Chr(&amp;HF) with RTS low and looking for it echoed back. On the
     ''' first echo it sends a three-byte sequence and switches to 115200. A second echo at 115200
-    ''' ends the scan, so on success the port is left at 115200. The limit is nine attempts.
-    ''' ReturnStatus is set True after the loop in every case.
+    ''' ends the scan, so on success the port is left at 115200. The limit is nine attempts. It
+    ''' returns True in every case.
     ''' </summary>
     Private Function InitializeIrDACradle8300() As Boolean
         ' Revised 07/02/2007
@@ -1332,12 +1323,11 @@ Public Class EModem
         '///
         On Error Resume Next
         '///
-        Dim TXstring As Short
+        Dim attemptCount As Short
         Dim Baud As Integer
         Dim dstring As String
         Dim Finished As Boolean
         Dim NoResponse As Boolean
-        Dim ReturnStatus As Boolean
         Dim CradleFlag As Boolean
 
         With SerialPort1
@@ -1372,7 +1362,6 @@ Public Class EModem
 
                 Wait(100)
 
-                dstring = ""
                 dstring = .ReadExisting()
 
                 .RtsEnable = True
@@ -1397,15 +1386,13 @@ Public Class EModem
                     CradleFlag = False
                 End If
 
-                TXstring = TXstring + 1
-                If TXstring > 8 Then NoResponse = True
+                attemptCount = attemptCount + 1
+                If attemptCount > 8 Then NoResponse = True
             End While
-
-            ReturnStatus = True
 
         End With
 
-        InitializeIrDACradle8300 = ReturnStatus
+        InitializeIrDACradle8300 = True
         '///
 
     End Function
@@ -1426,19 +1413,11 @@ Public Class EModem
         '///
 
         On Error Resume Next
-        Dim Baud As Integer
         Dim RateIndex As Short
         Dim x As Short
         Dim WaitTime As Short
-        Dim Finished As Boolean
-        Dim ReturnStatus As Boolean
-        Dim DtrSet As Boolean
         WaitTime = 5 '///
-        ' Finished and DtrSet serve only as the True (high) and False (low) levels below.
-        Finished = True
-        DtrSet = False
-        Baud = m_Baud
-        Select Case Baud
+        Select Case m_Baud
             Case 2400 : RateIndex = 6
             Case 4800 : RateIndex = 5
             Case 9600 : RateIndex = 4
@@ -1452,22 +1431,21 @@ Public Class EModem
 
         End Select
         With SerialPort1
-            .DtrEnable = Finished
-            .RtsEnable = Finished
+            .DtrEnable = True
+            .RtsEnable = True
             Wait(WaitTime * 2)
-            .RtsEnable = DtrSet
+            .RtsEnable = False
             Wait(WaitTime)
-            .RtsEnable = Finished
+            .RtsEnable = True
             Wait(WaitTime)
             For x = 1 To RateIndex
-                .DtrEnable = DtrSet
+                .DtrEnable = False
                 Wait(WaitTime)
-                .DtrEnable = Finished
+                .DtrEnable = True
                 Wait(WaitTime)
             Next
         End With
-        ReturnStatus = True
-        InitializeIrDACradle9723 = ReturnStatus
+        InitializeIrDACradle9723 = True
 
     End Function
 
@@ -1573,10 +1551,6 @@ Public Class EModem
         '///
         On Error Resume Next
         '///
-        Dim Buf As Boolean
-
-
-        If Not IsNothing(Dial) Then Buf = Dial
 
         ' Clearing first keeps an earlier reply from ending this wait.
         SerialPort1.DiscardInBuffer()
@@ -1591,7 +1565,7 @@ Public Class EModem
 
         If Abort Then Exit Function
 
-        If Buf = False Then
+        If Dial = False Then
             lblmessage.Text = "Waiting for modem response..."
         Else
             RaiseEvent EModemDialing()
@@ -1608,7 +1582,7 @@ Public Class EModem
         If TransferTimer.Enabled = False Then
             SendMessage = False
             ModemBuf = ""
-            If Buf = False Then lblmessage.Text = "No response from modem!"
+            If Dial = False Then lblmessage.Text = "No response from modem!"
             Exit Function
         End If
 
@@ -1720,7 +1694,6 @@ Public Class EModem
         '///
         On Error Resume Next
         '///
-        Dim ReturnStatus As Boolean
         Dim attemptCount As Short
 
         attemptCount = 0
@@ -1728,9 +1701,7 @@ Public Class EModem
         Do While (Abort = False) And (Connected = False) And (attemptCount < m_DialAttempts)
 
             lblmessage.Text = "Calling remote modem..."
-            ReturnStatus = SendMessage("ATD" & m_TelephoneNo & vbCr & vbLf, 60000, True)
-
-            If ReturnStatus = True Then
+            If SendMessage("ATD" & m_TelephoneNo & vbCr & vbLf, 60000, True) Then
                 '///
                 ModemBuf = ""
                 lblmessage.Text = "Connected"
@@ -1791,10 +1762,8 @@ Public Class EModem
         '///
         On Error Resume Next
         '///
-        Dim Start As Double
         Dim Stopp As Double
 
-        Start = GetTickCount()
         Stopp = GetTickCount + interval
 
         While (GetTickCount < Stopp)
