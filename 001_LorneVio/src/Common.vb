@@ -112,7 +112,7 @@ errorhandler:
             lpApp = My.Application.Info.AssemblyName.ToString + " Parameters"
 
             lpKey = "ServerType"
-            i = oIniFile.GetInteger(lpApp, lpKey, 0)
+            i = oIniFile.GetInteger(lpApp, lpKey, ServerTypes.SQLCE)
             config.ServerType = CType(i, ServerTypes)
 
             lpKey = "SQLCE_DBPath"
@@ -441,7 +441,7 @@ errorhandler:
             oIniFile = New IniFile(lpFilename)
             lpApp = My.Application.Info.AssemblyName.ToString + " Parameters"
             With oIniFile
-                .WriteInteger(lpApp, "ServerType", 0)
+                .WriteInteger(lpApp, "ServerType", ServerTypes.SQLCE)
                 .WriteString(lpApp, "SQLCE_DBPath", DFP + "\LorneVio.sdf")
                 .WriteInteger(lpApp, "SQLCE_Connection_Timeout", 15)
                 .WriteInteger(lpApp, "SQLCE_Execution_Timeout", 30)

@@ -279,8 +279,8 @@ Module ExcelImport
             Else
                 ' In the demo version TOP 5 limits the rows read, so the counts below never exceed
                 ' 5.
-                MsgBox("Import is limited to " & (5).ToString & " products only!", MsgBoxStyle.Information, "Demonstration Version")
-                da = New System.Data.OleDb.OleDbDataAdapter("SELECT TOP " & (5).ToString & " * FROM [" & ImportDetails.SelectedWorksheet & "] ", XLScn)
+                MsgBox("Import is limited to " & DEMO_RECORD_LIMIT.ToString & " products only!", MsgBoxStyle.Information, "Demonstration Version")
+                da = New System.Data.OleDb.OleDbDataAdapter("SELECT TOP " & DEMO_RECORD_LIMIT.ToString & " * FROM [" & ImportDetails.SelectedWorksheet & "] ", XLScn)
             End If
 
             ds = New DataSet

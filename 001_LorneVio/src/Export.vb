@@ -347,9 +347,9 @@ Module Export
                                     If i = 0 Then
                                         ' Transaction Type
                                         Select Case Val(dr.Item(i).ToString)
-                                            Case 1
+                                            Case Common.TRXTypes.StockMovementIN
                                                 line = line & "IN"
-                                            Case 2
+                                            Case Common.TRXTypes.StockMovementOUT
                                                 line = line & "OUT"
                                             Case Else
                                                 line = line & dr.Item(i).ToString.Trim

@@ -207,13 +207,13 @@ Module TextImport
 
             If Licence.LicenceInfo.Demo Then
                 Try
-                    MsgBox("Import is limited to " & (5).ToString & " products only!", MsgBoxStyle.Information, "Demonstration Version")
+                    MsgBox("Import is limited to " & DEMO_RECORD_LIMIT.ToString & " products only!", MsgBoxStyle.Information, "Demonstration Version")
                     If ImportDetails.rs.Rows.Count > 0 Then
                         ' Rows are deleted from the end, so a deletion never shifts a row that is
                         ' still to be visited. For 12 rows, indexes 11 down to 5 are deleted and 0
                         ' to 4 are kept.
                         For i As Integer = ImportDetails.rs.Rows.Count - 1 To 0 Step -1
-                            If i >= 5 Then
+                            If i >= DEMO_RECORD_LIMIT Then
                                 ImportDetails.rs.Rows.Item(i).Delete()
                             End If
                         Next i

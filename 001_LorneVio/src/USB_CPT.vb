@@ -126,7 +126,7 @@ Public Class USB_CPT
         ' The port is cleared only when no terminal is found any more, not on every USB removal.
         If newCOMport <= 0 Then
 
-            Common.config.USB_COMport = "Not selected"
+            Common.config.USB_COMport = NOTSELECTED
             WriteINIfile()
 
             If CPTConnected Then

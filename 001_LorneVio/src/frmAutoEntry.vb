@@ -42,9 +42,8 @@ Public Class frmAutoEntry
         DBStuff.GlobalManualEntry.RefNo = tbRefNo.Text.Trim
         DBStuff.GlobalManualEntry.Direction_str = cbDirection.Text
 
-        ' IN maps to 1 and OUT to 2; the value 0 set on load means no direction has been confirmed
-        ' yet.
-        DBStuff.GlobalManualEntry.TRXType = CInt(IIf(DBStuff.GlobalManualEntry.Direction_str.ToUpper = "IN", 1, 2))
+        ' The value 0 set on load means no direction has been confirmed yet.
+        DBStuff.GlobalManualEntry.TRXType = CInt(IIf(DBStuff.GlobalManualEntry.Direction_str.ToUpper = "IN", TRXTypes.StockMovementIN, TRXTypes.StockMovementOUT))
 
         DBStuff.GlobalManualEntry.ProductCode = ""
         DBStuff.GlobalManualEntry.Quantity = ""

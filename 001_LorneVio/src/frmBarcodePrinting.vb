@@ -10,8 +10,8 @@ Public Class frmBarcodePrinting
 
         With Me.cbPrinterType
             .Items.Clear()
-            .Items.Add("Toshiba EV4T-GS13-QM-R")
-            .Items.Add("Zebra GX420t")
+            .Items.Add(PrinterTypes.Toshiba_EV4T_GS13_QM_R)
+            .Items.Add(PrinterTypes.Zebra_GX420t)
             Try
                 Dim idxPrinter As Integer = .FindStringExact(Config.BLP_PrinterType)
                 ' FindStringExact returns -1 for a saved name not in the list, and that case falls
@@ -24,7 +24,7 @@ Public Class frmBarcodePrinting
 
         With Me.cbMediaType
             .Items.Clear()
-            .Items.Add("Z-Select 70mm x 32mm")
+            .Items.Add(MediaTypes.ZSelect_70x32)
             Try
                 Dim idxMedia As Integer = .FindStringExact(Config.BLP_MediaType)
                 .SelectedIndex = IIf(idxMedia < 0, 0, idxMedia)
@@ -334,55 +334,55 @@ Public Class frmBarcodePrinting
         ' the user change the selection or fields mid-run.
         Me.Enabled = False
         Dim rawcmd As String = "", JobID As String = ""
-        Dim fields_selected As Integer = 0
+        Dim RequiredHeight As Integer = 0
 
         'Remember the printer used
         Config.BLP_LastPrinterUsed = f.PrinterName
         WriteINIfile()
 
-        'Work out which fields to print and update stats
+        'Work out the height in mm of the lines to print, each with the gap below it
         Select Case cbLine1.SelectedIndex
             Case 0 'None
-                fields_selected += 0
+                RequiredHeight += 0
             Case 2, 3 'this is a barcode
-                fields_selected += 12 'this corresponds to 'barcodestats'
-                fields_selected += 1 'counts this as 1 extra field
+                RequiredHeight += BARCODE_HEIGHT
+                RequiredHeight += GAP
             Case Else 'anything else is a normal text line
-                fields_selected += 3 'this corresponds to 'textlinestats'
-                fields_selected += 1 'counts as 1 extra field
+                RequiredHeight += TEXT_HEIGHT
+                RequiredHeight += GAP
         End Select
 
         Select Case cbLine2.SelectedIndex
             Case 0 'None
-                fields_selected += 0
+                RequiredHeight += 0
             Case 2, 3 'this is a barcode
-                fields_selected += 12 'this corresponds to 'barcodestats'
-                fields_selected += 1 'counts this as 1 extra field
+                RequiredHeight += BARCODE_HEIGHT
+                RequiredHeight += GAP
             Case Else
-                fields_selected += 3 'this corresponds to 'textlinestats'
-                fields_selected += 1 'counts as 1 extra field
+                RequiredHeight += TEXT_HEIGHT
+                RequiredHeight += GAP
         End Select
 
         Select Case cbLine3.SelectedIndex
             Case 0 'None
-                fields_selected += 0
+                RequiredHeight += 0
             Case 2, 3 'this is a barcode
-                fields_selected += 12 'this corresponds to 'barcodestats'
-                fields_selected += 1 'counts this as 1 extra field
+                RequiredHeight += BARCODE_HEIGHT
+                RequiredHeight += GAP
             Case Else
-                fields_selected += 3 'this corresponds to 'textlinestats'
-                fields_selected += 1 'counts as 1 extra field
+                RequiredHeight += TEXT_HEIGHT
+                RequiredHeight += GAP
         End Select
 
         Select Case cbLine4.SelectedIndex
             Case 0 'None
-                fields_selected += 0
+                RequiredHeight += 0
             Case 2, 3 'this is a barcode
-                fields_selected += 12 'this corresponds to 'barcodestats'
-                fields_selected += 1 'counts this as 1 extra field
+                RequiredHeight += BARCODE_HEIGHT
+                RequiredHeight += GAP
             Case Else
-                fields_selected += 3 'this corresponds to 'textlinestats'
-                fields_selected += 1 'counts as 1 extra field
+                RequiredHeight += TEXT_HEIGHT
+                RequiredHeight += GAP
         End Select
 
         Dim pf As New frmProgress
@@ -414,7 +414,7 @@ Public Class frmBarcodePrinting
                 ' Val reads the leading digits and gives 0 for empty or non-numeric text. So "12abc"
                 ' asks for 12 copies and "" asks for 0. The copy count goes into each label command
                 ' rather than repeating the send.
-                rawcmd = BarcodePrinting.ConstructRAW(cbPrinterType.SelectedItem, cbMediaType.SelectedItem, dr, cbLine1, cbLine2, cbLine3, cbLine4, CInt(Val(tbCopies.Text)), fields_selected)
+                rawcmd = BarcodePrinting.ConstructRAW(cbPrinterType.SelectedItem, cbMediaType.SelectedItem, dr, cbLine1, cbLine2, cbLine3, cbLine4, CInt(Val(tbCopies.Text)), RequiredHeight)
                 ' A row that yields no command is skipped without sending anything to the printer.
                 If rawcmd.Length > 0 Then
                     JobID = "LorneVio label " & pf.pb1.Value.ToString & " of " & pf.pb1.Maximum.ToString

@@ -129,12 +129,12 @@ Public Class frmDataTransfer_CPT
         Dim fName As String = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData).ToString & "\" & My.Application.Info.CompanyName.ToString & "\" & My.Application.Info.AssemblyName.ToString
 
         If config.ConnectViaUSB = False Then
-            If config.RS232_COMport.Trim = "Not selected" Then
+            If config.RS232_COMport.Trim = NOTSELECTED Then
                 MsgBox("No communications port selected!", vbExclamation + vbOKOnly, "Communications error")
                 Exit Sub
             End If
         Else
-            If config.USB_COMport.Trim = "Not selected" Then
+            If config.USB_COMport.Trim = NOTSELECTED Then
                 MsgBox("No CipherLab USB device found!", vbExclamation + vbOKOnly, "Communications error")
                 Exit Sub
             End If
@@ -163,7 +163,7 @@ Public Class frmDataTransfer_CPT
             .IrDACradle8300 = True
             .Mode = SelriLix.EModem.EModemMode.WTF
             .ModemAutoAnswer = False
-            .ModemSpeaker = 0
+            .ModemSpeaker = SelriLix.EModem.EModemSpeaker.SpeakerOff
             .Port = com
             .SendDTS = True
             .TelephoneNo = ""
@@ -185,7 +185,7 @@ Public Class frmDataTransfer_CPT
 
         With Me.ToolStripComboBox1
             .Items.Clear()
-            .Items.Add("Not selected")
+            .Items.Add(NOTSELECTED)
             ' Index n holds "COMn" and index 0 holds "Not selected", so an item's index equals its
             ' port number. The [present] swap below keeps that, e.g. "COM3" at index 3 becomes
             ' "COM3 [present]" at index 3. Ports above COM255 are never listed.
@@ -213,7 +213,7 @@ Public Class frmDataTransfer_CPT
             If n > -1 Then
                 .SelectedIndex = n
             Else
-                config.RS232_COMport = "Not selected"
+                config.RS232_COMport = NOTSELECTED
             End If
         End With
 
@@ -235,12 +235,12 @@ Public Class frmDataTransfer_CPT
         Dim fileToSend As String = fName & "\UPLOAD.DAT"
 
         If config.ConnectViaUSB = False Then
-            If config.RS232_COMport.Trim = "Not selected" Then
+            If config.RS232_COMport.Trim = NOTSELECTED Then
                 MsgBox("No communications port selected!", vbExclamation + vbOKOnly, "Communications error")
                 Exit Sub
             End If
         Else
-            If config.USB_COMport.Trim = "Not selected" Then
+            If config.USB_COMport.Trim = NOTSELECTED Then
                 MsgBox("No CipherLab USB device found!", vbExclamation + vbOKOnly, "Communications error")
                 Exit Sub
             End If
@@ -268,7 +268,7 @@ Public Class frmDataTransfer_CPT
                 .IrDACradle8300 = True
                 .Mode = SelriLix.EModem.EModemMode.DTF
                 .ModemAutoAnswer = False
-                .ModemSpeaker = 0
+                .ModemSpeaker = SelriLix.EModem.EModemSpeaker.SpeakerOff
                 .Port = com
                 .SendDTS = True
                 .TelephoneNo = ""

@@ -10,7 +10,7 @@ Imports Opticon.csp2.net
 Public Class frmDataTransfer_OPN
 
     Private Sub frmDataTransfer_OPN_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        cbPort.Items.Add("Not selected")
+        cbPort.Items.Add(NOTSELECTED)
         ' Index n holds "COMn", so the index is the port number.
         For n As Integer = 1 To 255
             cbPort.Items.Add("COM" & n.ToString)

@@ -307,7 +307,7 @@ Public Class frmMain
                 Dim myWhere As String
                 ' Builds "(TRXType = 1 OR TRXType = 2)", so "All" removes only those two
                 ' transaction types. Rows of any other type stay.
-                myWhere = "(TRXType = " + (1).ToString + " OR TRXType = " + (2).ToString + ")"
+                myWhere = "(TRXType = " + CInt(TRXTypes.StockMovementIN).ToString + " OR TRXType = " + CInt(TRXTypes.StockMovementOUT).ToString + ")"
                 ClearMovements(myWhere)
             End If
         End If

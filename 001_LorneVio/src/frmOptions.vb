@@ -218,7 +218,7 @@ Public Class frmOptions
         Select Case cbServerType.SelectedIndex
             ' Only the selected server type is validated, but the fields for both types are saved
             ' below.
-            Case 0
+            Case ServerTypes.SQLCE
                 'SQL Compact Edition
                 With txtDBPath
                     If .Text.Length = 0 Then
@@ -235,7 +235,7 @@ Public Class frmOptions
 
                 config.ServerType = ServerTypes.SQLCE
 
-            Case 1
+            Case ServerTypes.DBENGINE
                 'Database Engine
                 config.ServerType = ServerTypes.DBENGINE
 

@@ -239,7 +239,7 @@ Public Class frmProducts
         Next
 
         With Me
-            .Text = "Products Database"
+            .Text = frmProductsTitle
             .SplitContainer1.Visible = False
             .tsbAdd.Enabled = True
             .tsbDelete.Enabled = False
@@ -294,7 +294,7 @@ Public Class frmProducts
         If mask Then Exit Sub
         If (Licence.LicenceInfo.Modules And 16) = 16 Then Exit Sub
 
-        Text = "Products Database - [changed]"
+        Text = frmProductsTitle & " - [changed]"
         tsbSave.Enabled = True
 
         'Clean up any previous errors
@@ -704,12 +704,11 @@ Public Class frmProducts
         'Disallow multple decimal points
 
         Select Case e.KeyValue
-            ' Key value 188 is the comma key and 110 is the numeric-pad decimal point.
-            Case 188 ' prevent a comma!
+            Case Keys.Oemcomma ' prevent a comma!
                 e.SuppressKeyPress = True
                 e.Handled = True
 
-            Case 110 'Numeric pad decimal point ["."]
+            Case Keys.Decimal 'Numeric pad decimal point ["."]
                 Dim txt As New TextBox
                 ' sender is one of the two price text boxes named in Handles.
                 txt = sender
@@ -724,8 +723,8 @@ Public Class frmProducts
         'Disallow decimal points and commas in quantity fields
         Select Case e.KeyValue
             ' Quantities are whole numbers, so the comma and both decimal point keys (main
-            ' keyboard 190, numeric pad 110) are blocked.
-            Case 188, 110, 190 ' prevent a comma!
+            ' keyboard and numeric pad) are blocked.
+            Case Keys.Oemcomma, Keys.Decimal, Keys.OemPeriod ' prevent a comma!
                 e.SuppressKeyPress = True
                 e.Handled = True
         End Select
@@ -829,7 +828,7 @@ Public Class frmProducts
 
                             ' Changing the image raises no TextChanged, so the form is marked as
                             ' changed directly.
-                            Text = "Products Database - [changed]"
+                            Text = frmProductsTitle & " - [changed]"
                             tsbSave.Enabled = True
 
                             'Clean up any previous errors
@@ -861,7 +860,7 @@ Public Class frmProducts
         End With
         lblNoImage.Visible = True
 
-        Text = "Products Database - [changed]"
+        Text = frmProductsTitle & " - [changed]"
         tsbSave.Enabled = True
         btnChoosePicture.Text = "Select Image File"
 
