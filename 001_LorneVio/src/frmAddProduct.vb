@@ -221,7 +221,6 @@ Public Class frmAddProduct
                 e.SuppressKeyPress = True
                 e.Handled = True
             Case Keys.Decimal
-                t = New TextBox
                 t = CType(sender, TextBox)
                 PeriodKeyPressed = t.Text.Contains(".")
                 If PeriodKeyPressed Then

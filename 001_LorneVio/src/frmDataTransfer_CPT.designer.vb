@@ -127,8 +127,8 @@ Partial Class frmDataTransfer_CPT
         '
         Me.EModem1.AutoTransfer = False
         Me.EModem1.BackColor = System.Drawing.Color.SteelBlue
-        Me.EModem1.Baud = CType(0, Long)
-        Me.EModem1.DialAttempts = CType(1, Short)
+        Me.EModem1.Baud = 0
+        Me.EModem1.DialAttempts = 1
         Me.EModem1.DownloadFilename = Nothing
         Me.EModem1.ErrorMessage = Nothing
         Me.EModem1.IrDACradle8300 = False

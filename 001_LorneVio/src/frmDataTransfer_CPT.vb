@@ -146,9 +146,9 @@ Public Class frmDataTransfer_CPT
             ' The stored RS232 value may carry the " [present]" suffix from the combo text, so
             ' only its first word is used as the port name.
             Dim str() As String = config.RS232_COMport.Trim.Split(Space(1))
-            com = str(0).Trim.ToString
+            com = str(0).Trim
         Else
-            com = config.USB_COMport.Trim.Trim.ToString
+            com = config.USB_COMport.Trim
         End If
 
         ' The buttons stay hidden until EModem raises Ok, Error or Abort; each of those handlers
@@ -255,9 +255,9 @@ Public Class frmDataTransfer_CPT
             Hourglass(False)
             If config.ConnectViaUSB = False Then
                 Dim str() As String = config.RS232_COMport.Trim.Split(Space(1))
-                com = str(0).Trim.ToString
+                com = str(0).Trim
             Else
-                com = config.USB_COMport.Trim.Trim.ToString
+                com = config.USB_COMport.Trim
             End If
 
             With EModem1

@@ -6,16 +6,15 @@ Public Class frmFieldMapping
         Get
             Dim fMap As String() = New String() {}
             For Each i As ListViewItem In lvdest.Items
-                Dim ii As ListViewItem = CType(i.Clone, ListViewItem)
                 ' The array grows by one slot per row, so its length always equals the number of
                 ' database rows.
                 ReDim Preserve fMap(fMap.Length)
                 ' Each entry is "database field|source field", for example "Price*|COST".
-                fMap(fMap.Length - 1) = ii.Text & "|"
-                If ii.SubItems.Count > 1 Then
+                fMap(fMap.Length - 1) = i.Text & "|"
+                If i.SubItems.Count > 1 Then
                     ' The mapped source name is the second column; an unmapped row yields
                     ' "dbfield|" with nothing after the bar.
-                    fMap(fMap.Length - 1) &= ii.SubItems(1).Text
+                    fMap(fMap.Length - 1) &= i.SubItems(1).Text
                 End If
             Next
             Return fMap
@@ -122,7 +121,7 @@ Public Class frmFieldMapping
     End Sub
 
     Private Sub lvsrc_ItemDrag(ByVal sender As Object, ByVal e As System.Windows.Forms.ItemDragEventArgs) Handles lvsrc.ItemDrag
-        Dim draggedItem As ListViewItem = (CType(sender.selecteditems(0), ListViewItem))
+        Dim draggedItem As ListViewItem = CType(sender.selecteditems(0), ListViewItem)
         sender.DoDragDrop(New DataObject("System.Windows.Forms.ListViewItem", draggedItem), DragDropEffects.Move)
     End Sub
 
@@ -131,11 +130,11 @@ Public Class frmFieldMapping
         If item_to_move.ListView.Name = sender.name Then Exit Sub
 
         Dim targetPoint As Point = lvdest.PointToClient(New Point(e.X, e.Y))
-        Dim targeted_item As ListViewItem = DirectCast(lvdest.GetItemAt(targetPoint.X, targetPoint.Y), ListViewItem)
+        Dim targeted_item As ListViewItem = lvdest.GetItemAt(targetPoint.X, targetPoint.Y)
 
         ' Drops onto empty space below the rows are ignored.
         If Not targeted_item Is Nothing Then
-            Dim targeted_item_index As Integer = CType(targeted_item.Index, Integer)
+            Dim targeted_item_index As Integer = targeted_item.Index
             Dim txt As String = ""
             ' A source field already mapped to the target row goes back to the unmapped list and
             ' is replaced.

@@ -20,7 +20,7 @@ Public Class frmProducts
 
         Dim ds As New DataSet
         Dim count As Integer
-        Dim cmd As String = CType(tsbSearch.Text, String).Trim
+        Dim cmd As String = tsbSearch.Text.Trim
         Dim sortby As String
         ' The search box is emptied before any check, so the typed text is gone even if the search
         ' is abandoned.
@@ -246,8 +246,8 @@ Public Class frmProducts
             .tsbSave.Enabled = False
 
             'Colour the "Quantity" text box
-            CType(.txtQuantity, System.Windows.Forms.TextBoxBase).BackColor = Color.White
-            CType(.txtQuantity, System.Windows.Forms.TextBoxBase).ForeColor = Color.Black
+            .txtQuantity.BackColor = Color.White
+            .txtQuantity.ForeColor = Color.Black
 
             .tsbSearch.Focus()
 
@@ -709,9 +709,8 @@ Public Class frmProducts
                 e.Handled = True
 
             Case Keys.Decimal 'Numeric pad decimal point ["."]
-                Dim txt As New TextBox
                 ' sender is one of the two price text boxes named in Handles.
-                txt = sender
+                Dim txt As TextBox = sender
                 If txt.Text.Contains(".") Then
                     e.SuppressKeyPress = True
                     e.Handled = True

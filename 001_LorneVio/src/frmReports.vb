@@ -956,7 +956,7 @@ Public Class frmReports
                         Dim cmd As New SqlServerCe.SqlCeCommand(stSQL, cn_SQLCE)
                         Dim DASummary As New SqlServerCe.SqlCeDataAdapter
                         Dim dsSummary As New DataSet
-                        Dim dtSummary As New DataTable
+                        Dim dtSummary As DataTable
                         DASummary.SelectCommand = cmd
                         DASummary.Fill(dsSummary, "summary")
                         dtSummary = dsSummary.Tables("summary")
@@ -1006,7 +1006,7 @@ Public Class frmReports
                         Dim cmd As New SqlClient.SqlCommand(stSQL, cn_SQL)
                         Dim DASummary As New SqlClient.SqlDataAdapter
                         Dim dsSummary As New DataSet
-                        Dim dtSummary As New DataTable
+                        Dim dtSummary As DataTable
                         DASummary.SelectCommand = cmd
                         DASummary.Fill(dsSummary, "summary")
                         dtSummary = dsSummary.Tables("summary")
