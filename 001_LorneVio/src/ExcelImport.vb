@@ -44,7 +44,7 @@ Module ExcelImport
     ''' </summary>
     Public Function GetSheetNames(ByVal XLScn As System.Data.OleDb.OleDbConnection) As String()
         Dim i As Integer
-        Dim getSN() As String = {}
+        Dim SheetNames() As String = {}
         Dim dt As System.Data.DataTable
 
         Try
@@ -53,17 +53,17 @@ Module ExcelImport
             For i = 0 To dt.Rows.Count - 1
                 ' The array grows by one element per row, so it always holds exactly the names
                 ' read so far.
-                ReDim Preserve getSN(getSN.Length)
-                getSN(getSN.GetUpperBound(0)) = dt.Rows(i)("TABLE_NAME").ToString
+                ReDim Preserve SheetNames(SheetNames.Length)
+                SheetNames(SheetNames.GetUpperBound(0)) = dt.Rows(i)("TABLE_NAME").ToString
             Next
 
             dt.Dispose()
         Catch ex As Exception
             MsgBox("Cannot determine sheet names within import file!" & vbCrLf & vbCrLf & ex.Message, MsgBoxStyle.Exclamation, " Import error")
-            ReDim getSN(-1)
+            ReDim SheetNames(-1)
         End Try
 
-        GetSheetNames = getSN
+        GetSheetNames = SheetNames
 
     End Function
     ''' <summary>
@@ -72,25 +72,25 @@ Module ExcelImport
     ''' </summary>
     Public Function GetEXCELColumnNames(ByVal XLScn As System.Data.OleDb.OleDbConnection, ByVal Worksheet As String) As String()
         Dim i As Integer
-        Dim GECCN() As String = {}
+        Dim ColumnNames() As String = {}
         Dim dt As System.Data.DataTable
 
         Try
             dt = XLScn.GetOleDbSchemaTable(OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, Worksheet, Nothing})
 
             For i = 0 To dt.Rows.Count - 1
-                ReDim Preserve GECCN(GECCN.Length)
-                GECCN(GECCN.GetUpperBound(0)) = dt.Rows(i)("COLUMN_NAME").ToString
+                ReDim Preserve ColumnNames(ColumnNames.Length)
+                ColumnNames(ColumnNames.GetUpperBound(0)) = dt.Rows(i)("COLUMN_NAME").ToString
             Next
 
 
             dt.Dispose()
         Catch ex As Exception
             MsgBox("Cannot determine column names within import file!" & vbCrLf & vbCrLf & ex.Message, MsgBoxStyle.Exclamation, " Import error")
-            ReDim GECCN(-1)
+            ReDim ColumnNames(-1)
         End Try
 
-        GetEXCELColumnNames = GECCN
+        GetEXCELColumnNames = ColumnNames
     End Function
     ''' <summary>
     ''' This is a wizard loop driven by PL. Retry results step back one stage and Cancel leaves with
@@ -267,8 +267,8 @@ Module ExcelImport
         Dim vFields() As String
         Dim intCtr, RecordCtr, SkipCtr, lastRecord As Integer
         Dim sExInsUpd, sDBInsert, sDBUpdate, sPK_fldname, sPK_value As String
-        Dim flag As Double
-        Dim flagRV As Boolean
+        Dim StockQty As Double
+        Dim IsQty As Boolean
 
         Try
             Dim da As OleDb.OleDbDataAdapter
@@ -347,8 +347,8 @@ Module ExcelImport
             sPK_fldname = ""
             sPK_value = ""
 
-            flag = 0
-            flagRV = False
+            StockQty = 0
+            IsQty = False
 
             Try
                 For Each field In ImportDetails.FieldMap
@@ -409,8 +409,8 @@ Module ExcelImport
                                             If vFields(1).ToString.ToUpper = "QUANTITY" Then
                                                 ' CInt later rounds this to the nearest even integer
                                                 ' on a tie, so a cell of 2.5 logs 2 and 3.5 logs 4.
-                                                flag = Val(dr.Item(vFields(1).ToString).ToString).ToString
-                                                flagRV = True
+                                                StockQty = Val(dr.Item(vFields(1).ToString).ToString)
+                                                IsQty = True
                                             End If
                                     End Select
                                     If dbvFields.Length = 4 Then
@@ -463,7 +463,7 @@ get_out:
                     End Select
                     intCtr += 1
                     ' The quantity adjustment is logged only after the insert succeeded.
-                    If flagRV Then StoreADJUSTMENT(TRXTypes.StockMovementSETQTYBYIMPORT, sPK_value, CInt(flag))
+                    If IsQty Then StoreADJUSTMENT(TRXTypes.StockMovementSETQTYBYIMPORT, sPK_value, CInt(StockQty))
                 Catch ex As System.Data.SqlServerCe.SqlCeException
                     If ex.Errors.Count > 0 Then
                         If ex.Errors(0).NativeError = 25016 Then
@@ -517,7 +517,7 @@ get_out:
                     End Select
                     RecordCtr += 1
                     ' As with inserts, the adjustment is logged only when the update succeeded.
-                    If flagRV Then StoreADJUSTMENT(TRXTypes.StockMovementSETQTYBYIMPORT, sPK_value, CInt(flag))
+                    If IsQty Then StoreADJUSTMENT(TRXTypes.StockMovementSETQTYBYIMPORT, sPK_value, CInt(StockQty))
                 Catch ex As System.Data.SqlServerCe.SqlCeException
                     ' UPDATE shouldn't throw a primary key violation error, but if it does, the app will tell you here, instead of crashing!
                     If ex.Errors.Count > 0 Then
@@ -541,8 +541,8 @@ get_out:
             End If
 
             ' reset this variable for the next iteration of the loop to prevent continuous re-adding logic.
-            flag = 0
-            flagRV = False
+            StockQty = 0
+            IsQty = False
 
         Next dr
 

@@ -213,7 +213,7 @@ Public Class frmReports
             ' Products alone. Their transaction filters are disabled in
             ' cbReportType_SelectedIndexChanged.
             Case ReportTypes.STOCK_CURRENT_LEVELS
-                Dim cxv As New DataSet
+                Dim dsReport As New DataSet
                 'buld sql statement
                 Dim strSQL As String = "SELECT p.ProductCode,p.ProductCode2,p.LongDescription,p.ShortDescription,p.BuyPrice,p.SellPrice,p.MinStockLevel,p.SupplierCode,p.ProductGroup,p.AF1,p.AF2,p.AF3,p.AF4,p.Quantity,p.Zone FROM Products p "
                 ' The prefix applies to the ProductCode filter only. All other filter columns are
@@ -229,16 +229,16 @@ Public Class frmReports
                         ' connection opened in frmReports_Load. Any change to one branch must be
                         ' made in the other.
                         Dim DA As New SqlServerCe.SqlCeDataAdapter(strSQL, cn_SQLCE)
-                        DA.Fill(cxv, "Products")
+                        DA.Fill(dsReport, "Products")
                         DA.Dispose()
                     Case ServerTypes.DBENGINE
                         Dim DA As New SqlClient.SqlDataAdapter(strSQL, cn_SQL)
-                        DA.Fill(cxv, "Products")
+                        DA.Fill(dsReport, "Products")
                         DA.Dispose()
                 End Select
 
                 'check if any data was returned
-                If cxv.Tables("Products").Rows.Count <= 0 Then
+                If dsReport.Tables("Products").Rows.Count <= 0 Then
                     ' The report name is the message box caption. GoTo TheEnd skips ShowDialog but
                     ' still disposes cr.
                     MsgBox("No records found", vbInformation, cbReportType.Items(cbReportType.SelectedIndex))
@@ -252,7 +252,7 @@ Public Class frmReports
                 With CR1
                     ' This table name must equal the name used in Fill above and the table name in
                     ' the report definition. Otherwise the report gets no rows.
-                    .Database.Tables("Products").SetDataSource(cxv)
+                    .Database.Tables("Products").SetDataSource(dsReport)
                     ' Text objects are looked up by their names in the report design. If one is
                     ' missing, the lookup and the assignment both fail and are passed over, so the
                     ' report keeps its designed text.
@@ -296,7 +296,7 @@ Public Class frmReports
             ' Strictly below: a product holding 5 with MinStockLevel 5 is not listed, but one
             ' holding 4 is.
             Case ReportTypes.STOCK_BELOW_REORDER
-                Dim cxv As New DataSet
+                Dim dsReport As New DataSet
                 'buld sql statement
                 Dim strSQL As String = "SELECT p.ProductCode,p.ProductCode2,p.LongDescription,p.ShortDescription,p.BuyPrice,p.SellPrice,p.MinStockLevel,p.SupplierCode,p.ProductGroup,p.AF1,p.AF2,p.AF3,p.AF4,p.Quantity,p.Zone FROM Products p "
                 ' The base clause already starts with WHERE, so CreateSELECTstring joins further
@@ -311,16 +311,16 @@ Public Class frmReports
                 Select Case config.ServerType
                     Case ServerTypes.SQLCE
                         Dim DA As New SqlServerCe.SqlCeDataAdapter(strSQL, cn_SQLCE)
-                        DA.Fill(cxv, "Products")
+                        DA.Fill(dsReport, "Products")
                         DA.Dispose()
                     Case ServerTypes.DBENGINE
                         Dim DA As New SqlClient.SqlDataAdapter(strSQL, cn_SQL)
-                        DA.Fill(cxv, "Products")
+                        DA.Fill(dsReport, "Products")
                         DA.Dispose()
                 End Select
 
                 'check if any data was returned
-                If cxv.Tables("Products").Rows.Count <= 0 Then
+                If dsReport.Tables("Products").Rows.Count <= 0 Then
                     MsgBox("No records found", vbInformation, cbReportType.Items(cbReportType.SelectedIndex))
                     GoTo TheEnd
                 End If
@@ -330,7 +330,7 @@ Public Class frmReports
 
                 'apply data to report
                 With CR1
-                    .Database.Tables("Products").SetDataSource(cxv)
+                    .Database.Tables("Products").SetDataSource(dsReport)
                     Dim txtTitle As CrystalDecisions.CrystalReports.Engine.TextObject = TryCast(.ReportDefinition.ReportObjects.Item("txtTitle"), CrystalDecisions.CrystalReports.Engine.TextObject)
                     txtTitle.Text = CType(cbReportType.Items(cbReportType.SelectedIndex), String)
 
@@ -362,7 +362,7 @@ Public Class frmReports
                 cr.Text = cbReportType.Items(cbReportType.SelectedIndex)
             ' Includes negative quantities as well as zero.
             Case ReportTypes.STOCK_OUT_OF_STOCK
-                Dim cxv As New DataSet
+                Dim dsReport As New DataSet
                 'buld sql statement
                 Dim strSQL As String = "SELECT p.ProductCode,p.ProductCode2,p.LongDescription,p.ShortDescription,p.BuyPrice,p.SellPrice,p.MinStockLevel,p.SupplierCode,p.ProductGroup,p.AF1,p.AF2,p.AF3,p.AF4,p.Quantity,p.Zone FROM Products p "
                 sql = "WHERE p.Quantity <= 0 "
@@ -375,16 +375,16 @@ Public Class frmReports
                 Select Case config.ServerType
                     Case ServerTypes.SQLCE
                         Dim DA As New SqlServerCe.SqlCeDataAdapter(strSQL, cn_SQLCE)
-                        DA.Fill(cxv, "Products")
+                        DA.Fill(dsReport, "Products")
                         DA.Dispose()
                     Case ServerTypes.DBENGINE
                         Dim DA As New SqlClient.SqlDataAdapter(strSQL, cn_SQL)
-                        DA.Fill(cxv, "Products")
+                        DA.Fill(dsReport, "Products")
                         DA.Dispose()
                 End Select
 
                 'check if any data was returned
-                If cxv.Tables("Products").Rows.Count <= 0 Then
+                If dsReport.Tables("Products").Rows.Count <= 0 Then
                     MsgBox("No records found", vbInformation, cbReportType.Items(cbReportType.SelectedIndex))
                     GoTo TheEnd
                 End If
@@ -394,7 +394,7 @@ Public Class frmReports
 
                 'apply data to report
                 With CR1
-                    .Database.Tables("Products").SetDataSource(cxv)
+                    .Database.Tables("Products").SetDataSource(dsReport)
                     Dim txtTitle As CrystalDecisions.CrystalReports.Engine.TextObject = TryCast(.ReportDefinition.ReportObjects.Item("txtTitle"), CrystalDecisions.CrystalReports.Engine.TextObject)
                     txtTitle.Text = CType(cbReportType.Items(cbReportType.SelectedIndex), String)
 
@@ -428,7 +428,7 @@ Public Class frmReports
             ' movements flagged as exceptions, which have their own report. The inner join drops
             ' movements whose product code has no Products row. Rows come oldest first.
             Case ReportTypes.STOCK_MOVEMENTS
-                Dim cxv As New DataSet
+                Dim dsReport As New DataSet
                 'buld sql statement
                 Dim strSQL As String = "SELECT p.ProductCode,p.ProductCode2,p.LongDescription,p.ShortDescription,p.BuyPrice,p.SellPrice,p.MinStockLevel,p.SupplierCode,p.ProductGroup,p.AF1,p.AF2,p.AF3,p.AF4,p.Quantity,p.Zone,t.TRXType,t.OPID,t.RefNo,t.Quantity as ADJQuantity,t.DTS,t.Exception,t.SerialNo FROM Products p INNER JOIN Transactions t ON t.ProductCode = p.ProductCode "
                 ' ProductCode is the only filter column in both tables and needs the "p." prefix.
@@ -446,16 +446,16 @@ Public Class frmReports
                         Dim DA As New SqlServerCe.SqlCeDataAdapter(strSQL, cn_SQLCE)
                         ' The table name "StockData" must match the table in every movement report
                         ' design that this query feeds.
-                        DA.Fill(cxv, "StockData")
+                        DA.Fill(dsReport, "StockData")
                         DA.Dispose()
                     Case ServerTypes.DBENGINE
                         Dim DA As New SqlClient.SqlDataAdapter(strSQL, cn_SQL)
-                        DA.Fill(cxv, "StockData")
+                        DA.Fill(dsReport, "StockData")
                         DA.Dispose()
                 End Select
 
                 'check if any data was returned
-                If cxv.Tables("StockData").Rows.Count <= 0 Then
+                If dsReport.Tables("StockData").Rows.Count <= 0 Then
                     MsgBox("No records found", vbInformation, cbReportType.Items(cbReportType.SelectedIndex))
                     GoTo TheEnd
                 End If
@@ -465,7 +465,7 @@ Public Class frmReports
 
                 'apply data to report
                 With CR1
-                    .Database.Tables("StockData").SetDataSource(cxv)
+                    .Database.Tables("StockData").SetDataSource(dsReport)
                     Dim txtTitle As CrystalDecisions.CrystalReports.Engine.TextObject = TryCast(.ReportDefinition.ReportObjects.Item("txtTitle"), CrystalDecisions.CrystalReports.Engine.TextObject)
                     txtTitle.Text = CType(cbReportType.Items(cbReportType.SelectedIndex), String)
 
@@ -497,7 +497,7 @@ Public Class frmReports
                 cr.Text = cbReportType.Items(cbReportType.SelectedIndex)
             ' Same query and order as STOCK_MOVEMENTS. Only the report object differs.
             Case ReportTypes.STOCK_MOVEMENTS_BY_PRODUCT
-                Dim cxv As New DataSet
+                Dim dsReport As New DataSet
                 'buld sql statement
                 Dim strSQL As String = "SELECT p.ProductCode,p.ProductCode2,p.LongDescription,p.ShortDescription,p.BuyPrice,p.SellPrice,p.MinStockLevel,p.SupplierCode,p.ProductGroup,p.AF1,p.AF2,p.AF3,p.AF4,p.Quantity,p.Zone,t.TRXType,t.OPID,t.RefNo,t.Quantity as ADJQuantity,t.DTS,t.Exception,t.SerialNo FROM Products p INNER JOIN Transactions t ON t.ProductCode = p.ProductCode "
                 sql = "WHERE t.Exception = 0 AND (t.TRXType = 1 OR t.TRXType = 2)"
@@ -509,16 +509,16 @@ Public Class frmReports
                 Select Case config.ServerType
                     Case ServerTypes.SQLCE
                         Dim DA As New SqlServerCe.SqlCeDataAdapter(strSQL, cn_SQLCE)
-                        DA.Fill(cxv, "StockData")
+                        DA.Fill(dsReport, "StockData")
                         DA.Dispose()
                     Case ServerTypes.DBENGINE
                         Dim DA As New SqlClient.SqlDataAdapter(strSQL, cn_SQL)
-                        DA.Fill(cxv, "StockData")
+                        DA.Fill(dsReport, "StockData")
                         DA.Dispose()
                 End Select
 
                 'check if any data was returned
-                If cxv.Tables("StockData").Rows.Count <= 0 Then
+                If dsReport.Tables("StockData").Rows.Count <= 0 Then
                     MsgBox("No records found", vbInformation, cbReportType.Items(cbReportType.SelectedIndex))
                     GoTo TheEnd
                 End If
@@ -528,7 +528,7 @@ Public Class frmReports
 
                 'apply data to report
                 With CR1
-                    .Database.Tables("StockData").SetDataSource(cxv)
+                    .Database.Tables("StockData").SetDataSource(dsReport)
                     Dim txtTitle As CrystalDecisions.CrystalReports.Engine.TextObject = TryCast(.ReportDefinition.ReportObjects.Item("txtTitle"), CrystalDecisions.CrystalReports.Engine.TextObject)
                     txtTitle.Text = CType(cbReportType.Items(cbReportType.SelectedIndex), String)
 
@@ -561,7 +561,7 @@ Public Class frmReports
             ' Adds transaction types 4 and 5 to the IN and OUT movements. cbType is disabled for
             ' this report because it can only select type 1 or 2.
             Case ReportTypes.STOCK_TRANSACTIONS_BY_PRODUCT
-                Dim cxv As New DataSet
+                Dim dsReport As New DataSet
                 'buld sql statement
                 Dim strSQL As String = "SELECT p.ProductCode,p.ProductCode2,p.LongDescription,p.ShortDescription,p.BuyPrice,p.SellPrice,p.MinStockLevel,p.SupplierCode,p.ProductGroup,p.AF1,p.AF2,p.AF3,p.AF4,p.Quantity,p.Zone,t.TRXType,t.OPID,t.RefNo,t.Quantity as ADJQuantity,t.DTS,t.Exception,t.SerialNo FROM Products p INNER JOIN Transactions t ON t.ProductCode = p.ProductCode "
                 sql = "WHERE t.Exception = 0 AND (t.TRXType = 1 OR t.TRXType = 2 OR t.trxtype = 4 or t.trxtype = 5)"
@@ -573,16 +573,16 @@ Public Class frmReports
                 Select Case config.ServerType
                     Case ServerTypes.SQLCE
                         Dim DA As New SqlServerCe.SqlCeDataAdapter(strSQL, cn_SQLCE)
-                        DA.Fill(cxv, "StockData")
+                        DA.Fill(dsReport, "StockData")
                         DA.Dispose()
                     Case ServerTypes.DBENGINE
                         Dim DA As New SqlClient.SqlDataAdapter(strSQL, cn_SQL)
-                        DA.Fill(cxv, "StockData")
+                        DA.Fill(dsReport, "StockData")
                         DA.Dispose()
                 End Select
 
                 'check if any data was returned
-                If cxv.Tables("StockData").Rows.Count <= 0 Then
+                If dsReport.Tables("StockData").Rows.Count <= 0 Then
                     MsgBox("No records found", vbInformation, cbReportType.Items(cbReportType.SelectedIndex))
                     GoTo TheEnd
                 End If
@@ -592,7 +592,7 @@ Public Class frmReports
 
                 'apply data to report
                 With CR1
-                    .Database.Tables("StockData").SetDataSource(cxv)
+                    .Database.Tables("StockData").SetDataSource(dsReport)
                     Dim txtTitle As CrystalDecisions.CrystalReports.Engine.TextObject = TryCast(.ReportDefinition.ReportObjects.Item("txtTitle"), CrystalDecisions.CrystalReports.Engine.TextObject)
                     txtTitle.Text = CType(cbReportType.Items(cbReportType.SelectedIndex), String)
 
@@ -624,7 +624,7 @@ Public Class frmReports
                 cr.Text = cbReportType.Items(cbReportType.SelectedIndex)
             ' Same query and order as STOCK_MOVEMENTS. Only the report object differs.
             Case ReportTypes.STOCK_MOVEMENTS_SUMMARY
-                Dim cxv As New DataSet
+                Dim dsReport As New DataSet
                 'buld sql statement
                 Dim strSQL As String = "SELECT p.ProductCode,p.ProductCode2,p.LongDescription,p.ShortDescription,p.BuyPrice,p.SellPrice,p.MinStockLevel,p.SupplierCode,p.ProductGroup,p.AF1,p.AF2,p.AF3,p.AF4,p.Quantity,p.Zone,t.TRXType,t.OPID,t.RefNo,t.Quantity as ADJQuantity,t.DTS,t.Exception,t.SerialNo FROM Products p INNER JOIN Transactions t ON t.ProductCode = p.ProductCode "
                 sql = "WHERE t.Exception = 0 AND (t.TRXType = 1 OR t.TRXType = 2)"
@@ -636,16 +636,16 @@ Public Class frmReports
                 Select Case config.ServerType
                     Case ServerTypes.SQLCE
                         Dim DA As New SqlServerCe.SqlCeDataAdapter(strSQL, cn_SQLCE)
-                        DA.Fill(cxv, "StockData")
+                        DA.Fill(dsReport, "StockData")
                         DA.Dispose()
                     Case ServerTypes.DBENGINE
                         Dim DA As New SqlClient.SqlDataAdapter(strSQL, cn_SQL)
-                        DA.Fill(cxv, "StockData")
+                        DA.Fill(dsReport, "StockData")
                         DA.Dispose()
                 End Select
 
                 'check if any data was returned
-                If cxv.Tables("StockData").Rows.Count <= 0 Then
+                If dsReport.Tables("StockData").Rows.Count <= 0 Then
                     MsgBox("No records found", vbInformation, cbReportType.Items(cbReportType.SelectedIndex))
                     GoTo TheEnd
                 End If
@@ -655,7 +655,7 @@ Public Class frmReports
 
                 'apply data to report
                 With CR1
-                    .Database.Tables("StockData").SetDataSource(cxv)
+                    .Database.Tables("StockData").SetDataSource(dsReport)
                     Dim txtTitle As CrystalDecisions.CrystalReports.Engine.TextObject = TryCast(.ReportDefinition.ReportObjects.Item("txtTitle"), CrystalDecisions.CrystalReports.Engine.TextObject)
                     txtTitle.Text = CType(cbReportType.Items(cbReportType.SelectedIndex), String)
 
@@ -692,7 +692,7 @@ Public Class frmReports
             ' For the same reason the product code filter uses "t." and the product-column filters
             ' are disabled for this report.
             Case ReportTypes.STOCK_MOVEMENT_EXCEPTIONS
-                Dim cxv As New DataSet
+                Dim dsReport As New DataSet
                 'buld sql statement
                 Dim strSQL As String = "SELECT t.ProductCode,p.ProductCode2,p.LongDescription,p.ShortDescription,p.BuyPrice,p.SellPrice,p.MinStockLevel,p.SupplierCode,p.ProductGroup,p.AF1,p.AF2,p.AF3,p.AF4,p.Quantity,p.Zone,t.TRXType,t.OPID,t.RefNo,t.Quantity as ADJQuantity,t.DTS,t.Exception,t.SerialNo FROM Transactions t LEFT OUTER JOIN Products p ON p.ProductCode = t.ProductCode "
                 sql = "WHERE t.Exception = 1 AND (t.TRXType = 1 OR t.TRXType = 2)"
@@ -704,16 +704,16 @@ Public Class frmReports
                 Select Case config.ServerType
                     Case ServerTypes.SQLCE
                         Dim DA As New SqlServerCe.SqlCeDataAdapter(strSQL, cn_SQLCE)
-                        DA.Fill(cxv, "StockData")
+                        DA.Fill(dsReport, "StockData")
                         DA.Dispose()
                     Case ServerTypes.DBENGINE
                         Dim DA As New SqlClient.SqlDataAdapter(strSQL, cn_SQL)
-                        DA.Fill(cxv, "StockData")
+                        DA.Fill(dsReport, "StockData")
                         DA.Dispose()
                 End Select
 
                 'check if any data was returned
-                If cxv.Tables("StockData").Rows.Count <= 0 Then
+                If dsReport.Tables("StockData").Rows.Count <= 0 Then
                     MsgBox("No records found", vbInformation, cbReportType.Items(cbReportType.SelectedIndex))
                     GoTo TheEnd
                 End If
@@ -723,7 +723,7 @@ Public Class frmReports
 
                 'apply data to report
                 With CR1
-                    .Database.Tables("StockData").SetDataSource(cxv)
+                    .Database.Tables("StockData").SetDataSource(dsReport)
                     Dim txtTitle As CrystalDecisions.CrystalReports.Engine.TextObject = TryCast(.ReportDefinition.ReportObjects.Item("txtTitle"), CrystalDecisions.CrystalReports.Engine.TextObject)
                     txtTitle.Text = CType(cbReportType.Items(cbReportType.SelectedIndex), String)
 
@@ -757,7 +757,7 @@ Public Class frmReports
             ' example, counts of 3 and 4 on a product holding 10 give ST_Quantity 7, DTS as the
             ' latest count time and Difference -3.
             Case ReportTypes.STOCK_TAKE_COUNTED
-                Dim cxv As New DataSet
+                Dim dsReport As New DataSet
                 Dim strSQL As String = ""
                 'buld sql statement
                 strSQL = "SELECT t.ProductCode,p.ProductCode2,p.LongDescription,p.ShortDescription,p.BuyPrice,p.SellPrice,p.MinStockLevel,p.SupplierCode,p.ProductGroup,p.AF1,p.AF2,p.AF3,p.AF4,p.Quantity,p.Zone,SUM(t.Quantity) AS ST_Quantity, MAX(t.DTS) AS DTS, (SUM(t.Quantity) - p.Quantity) as Difference FROM Transactions t LEFT JOIN Products p ON p.ProductCode = t.ProductCode "
@@ -776,16 +776,16 @@ Public Class frmReports
                 Select Case config.ServerType
                     Case ServerTypes.SQLCE
                         Dim DA As New SqlServerCe.SqlCeDataAdapter(strSQL, cn_SQLCE)
-                        DA.Fill(cxv, "Stocktake")
+                        DA.Fill(dsReport, "Stocktake")
                         DA.Dispose()
                     Case ServerTypes.DBENGINE
                         Dim DA As New SqlClient.SqlDataAdapter(strSQL, cn_SQL)
-                        DA.Fill(cxv, "Stocktake")
+                        DA.Fill(dsReport, "Stocktake")
                         DA.Dispose()
                 End Select
 
                 'check if any data was returned
-                If cxv.Tables("Stocktake").Rows.Count <= 0 Then
+                If dsReport.Tables("Stocktake").Rows.Count <= 0 Then
                     MsgBox("No records found", vbInformation, cbReportType.Items(cbReportType.SelectedIndex))
                     GoTo TheEnd
                 End If
@@ -795,7 +795,7 @@ Public Class frmReports
 
                 'apply data to report
                 With CR1
-                    .Database.Tables("Stocktake").SetDataSource(cxv)
+                    .Database.Tables("Stocktake").SetDataSource(dsReport)
                     Dim txtTitle As CrystalDecisions.CrystalReports.Engine.TextObject = TryCast(.ReportDefinition.ReportObjects.Item("txtTitle"), CrystalDecisions.CrystalReports.Engine.TextObject)
                     txtTitle.Text = CType(cbReportType.Items(cbReportType.SelectedIndex), String)
 
@@ -831,7 +831,7 @@ Public Class frmReports
             ' applied after the row count check, so the check counts every counted product,
             ' including those with no variance.
             Case ReportTypes.STOCK_TAKE_VARIANCES
-                Dim cxv As New DataSet
+                Dim dsReport As New DataSet
                 Dim strSQL As String = ""
                 'buld sql statement
                 strSQL = "SELECT t.ProductCode,p.ProductCode2,p.LongDescription,p.ShortDescription,p.BuyPrice,p.SellPrice,p.MinStockLevel,p.SupplierCode,p.ProductGroup,p.AF1,p.AF2,p.AF3,p.AF4,p.Quantity,p.Zone,SUM(t.Quantity) AS ST_Quantity, MAX(t.DTS) AS DTS, (SUM(t.Quantity) - p.Quantity) as Difference FROM Transactions t LEFT JOIN Products p ON p.ProductCode = t.ProductCode "
@@ -849,16 +849,16 @@ Public Class frmReports
                 Select Case config.ServerType
                     Case ServerTypes.SQLCE
                         Dim DA As New SqlServerCe.SqlCeDataAdapter(strSQL, cn_SQLCE)
-                        DA.Fill(cxv, "Stocktake")
+                        DA.Fill(dsReport, "Stocktake")
                         DA.Dispose()
                     Case ServerTypes.DBENGINE
                         Dim DA As New SqlClient.SqlDataAdapter(strSQL, cn_SQL)
-                        DA.Fill(cxv, "Stocktake")
+                        DA.Fill(dsReport, "Stocktake")
                         DA.Dispose()
                 End Select
 
                 'check if any data was returned
-                If cxv.Tables("Stocktake").Rows.Count <= 0 Then
+                If dsReport.Tables("Stocktake").Rows.Count <= 0 Then
                     MsgBox("No records found", vbInformation, cbReportType.Items(cbReportType.SelectedIndex))
                     GoTo TheEnd
                 End If
@@ -868,7 +868,7 @@ Public Class frmReports
 
                 'apply data to report
                 With CR1
-                    .Database.Tables("Stocktake").SetDataSource(cxv)
+                    .Database.Tables("Stocktake").SetDataSource(dsReport)
                     Dim txtTitle As CrystalDecisions.CrystalReports.Engine.TextObject = TryCast(.ReportDefinition.ReportObjects.Item("txtTitle"), CrystalDecisions.CrystalReports.Engine.TextObject)
                     txtTitle.Text = CType(cbReportType.Items(cbReportType.SelectedIndex), String)
 
@@ -1087,7 +1087,7 @@ Public Class frmReports
             ' That is why the product code is filtered as "t." and every other filter is disabled
             ' for this report.
             Case ReportTypes.STOCK_TAKE_EXCEPTIONS
-                Dim cxv As New DataSet
+                Dim dsReport As New DataSet
                 Dim strSQL As String = ""
                 'buld sql statement
                 strSQL = "SELECT t.ProductCode,p.ProductCode2,p.LongDescription,p.ShortDescription,p.BuyPrice,p.SellPrice,p.MinStockLevel,p.SupplierCode,p.ProductGroup,p.AF1,p.AF2,p.AF3,p.AF4,p.Quantity,p.Zone,SUM(t.Quantity) AS ST_Quantity, MAX(t.DTS) AS DTS, (SUM(t.Quantity) - p.Quantity) as Difference FROM Transactions t LEFT JOIN Products p ON p.ProductCode = t.ProductCode "
@@ -1101,16 +1101,16 @@ Public Class frmReports
                 Select Case config.ServerType
                     Case ServerTypes.SQLCE
                         Dim DA As New SqlServerCe.SqlCeDataAdapter(strSQL, cn_SQLCE)
-                        DA.Fill(cxv, "Stocktake")
+                        DA.Fill(dsReport, "Stocktake")
                         DA.Dispose()
                     Case ServerTypes.DBENGINE
                         Dim DA As New SqlClient.SqlDataAdapter(strSQL, cn_SQL)
-                        DA.Fill(cxv, "Stocktake")
+                        DA.Fill(dsReport, "Stocktake")
                         DA.Dispose()
                 End Select
 
                 'check if any data was returned
-                If cxv.Tables("Stocktake").Rows.Count <= 0 Then
+                If dsReport.Tables("Stocktake").Rows.Count <= 0 Then
                     MsgBox("No records found", vbInformation, cbReportType.Items(cbReportType.SelectedIndex))
                     GoTo TheEnd
                 End If
@@ -1120,7 +1120,7 @@ Public Class frmReports
 
                 'apply data to report
                 With CR1
-                    .Database.Tables("Stocktake").SetDataSource(cxv)
+                    .Database.Tables("Stocktake").SetDataSource(dsReport)
                     Dim txtTitle As CrystalDecisions.CrystalReports.Engine.TextObject = TryCast(.ReportDefinition.ReportObjects.Item("txtTitle"), CrystalDecisions.CrystalReports.Engine.TextObject)
                     txtTitle.Text = CType(cbReportType.Items(cbReportType.SelectedIndex), String)
 
@@ -1155,7 +1155,7 @@ Public Class frmReports
             ' under one reference gives 6 still on site. The report's record selection formula
             ' below drops rows with Difference 0, where everything sent out has come back.
             Case ReportTypes.ITEMS_ON_SITE, ReportTypes.ITEMS_ON_SITE_CONSUMABLE_ONLY, ReportTypes.ITEMS_ON_SITE_NON_CONSUMABLE_ONLY
-                Dim cxv As New DataSet
+                Dim dsReport As New DataSet
                 ' The movement type numbers come from Common.TRXTypes through Val, so the SQL
                 ' holds each type's numeric value. NULL SellPrice and Consumable are returned as
                 ' 0.
@@ -1194,16 +1194,16 @@ Public Class frmReports
                 Select Case config.ServerType
                     Case ServerTypes.SQLCE
                         Dim DA As New SqlServerCe.SqlCeDataAdapter(inSQL, cn_SQLCE)
-                        DA.Fill(cxv, "ItemsOnSite")
+                        DA.Fill(dsReport, "ItemsOnSite")
                         DA.Dispose()
                     Case ServerTypes.DBENGINE
                         Dim DA As New SqlClient.SqlDataAdapter(inSQL, cn_SQL)
-                        DA.Fill(cxv, "ItemsOnSite")
+                        DA.Fill(dsReport, "ItemsOnSite")
                         DA.Dispose()
                 End Select
 
                 'check if any data was returned
-                If cxv.Tables("ItemsOnSite").Rows.Count <= 0 Then
+                If dsReport.Tables("ItemsOnSite").Rows.Count <= 0 Then
                     MsgBox("No records found", vbInformation, cbReportType.Items(cbReportType.SelectedIndex))
                     GoTo TheEnd
                 End If
@@ -1213,7 +1213,7 @@ Public Class frmReports
 
                 'apply data to report
                 With cr1
-                    .Database.Tables("ItemsOnSite").SetDataSource(cxv)
+                    .Database.Tables("ItemsOnSite").SetDataSource(dsReport)
                     'do selection formula
                     .RecordSelectionFormula = "{ItemsOnSite.Difference} <> 0"
 
