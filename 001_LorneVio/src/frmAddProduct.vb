@@ -282,7 +282,7 @@ Public Class frmAddProduct
                 .FileName = ""
             Else
                 ' Rebuilds the absolute folder from the relative Tag, so Tag must stay in the form
-                ' produced at 753 and 792.
+                ' produced above and after the dialog.
                 .InitialDirectory = config.ImageFolder & IO.Path.GetDirectoryName(pctProductImage.Tag.ToString)
                 .FileName = IO.Path.GetFileName(pctProductImage.Tag.ToString.Trim)
             End If
@@ -317,7 +317,7 @@ Public Class frmAddProduct
                                 pctProductImage.Image = img
                             End If
                             iw = InStr(.FileName, config.ImageFolder, CompareMethod.Text)
-                            ' Same relative-path rule as 753. Tag changes only after the image has
+                            ' Same relative-path rule as above. Tag changes only after the image has
                             ' loaded.
                             pctProductImage.Tag = Mid(.FileName, iw + config.ImageFolder.Length)
                         End If
